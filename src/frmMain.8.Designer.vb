@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TxtSokuIkei As System.Windows.Forms.TextBox
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Button20 As System.Windows.Forms.Button
+    Friend WithEvents Button21 As System.Windows.Forms.Button
+    Friend WithEvents Button22 As System.Windows.Forms.Button
+    Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents MenuItem_Import As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem_RecentFile01 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem_RecentFile02 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem_RecentFile03 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem_RecentFile04 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem_RecentFile05 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem_End As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GroupBox22 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label115 As System.Windows.Forms.Label
+    Friend WithEvents BtnNameKei As System.Windows.Forms.Button
+    Friend WithEvents BtnNameBou As System.Windows.Forms.Button
+    Friend WithEvents TxtNameRiku As System.Windows.Forms.TextBox
+    Friend WithEvents TxtNameUmi As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label118 As System.Windows.Forms.Label
+    Friend WithEvents Txt10 As System.Windows.Forms.TextBox
+    Friend WithEvents Txt9 As System.Windows.Forms.TextBox
+    Friend WithEvents Txt8 As System.Windows.Forms.TextBox
+    Friend WithEvents Txt7 As System.Windows.Forms.TextBox
+    Friend WithEvents Label117 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents OptMaru4 As System.Windows.Forms.RadioButton
+    Friend WithEvents OptMaru5 As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents TxtTanSWater As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents TxtTanMat As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents TxtTanTKon As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox21 As System.Windows.Forms.GroupBox
+    Friend WithEvents TxtCalPitch As System.Windows.Forms.TextBox
+    Friend WithEvents Label116 As System.Windows.Forms.Label
+    Friend WithEvents TxtSuetukeSuisin As System.Windows.Forms.TextBox
+    Friend WithEvents TxtSuetukeLimit As System.Windows.Forms.TextBox
+    Friend WithEvents Label114 As System.Windows.Forms.Label
+    Friend WithEvents Label113 As System.Windows.Forms.Label
+    Friend WithEvents TxtKangenLimit As System.Windows.Forms.TextBox
+    Friend WithEvents Label112 As System.Windows.Forms.Label
+End Class

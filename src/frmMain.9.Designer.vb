@@ -1,0 +1,52 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TxtGCLimit As System.Windows.Forms.TextBox
+    Friend WithEvents Label111 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents GrpRA As System.Windows.Forms.GroupBox
+    Friend WithEvents TxtRSzA8 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSzA7 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSzA6 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSzA5 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSzA4 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSzA3 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSzA2 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSzA1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents GrpR1 As System.Windows.Forms.GroupBox
+    Friend WithEvents TxtRSz18 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSz17 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSz16 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSz15 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSz14 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSz13 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSz12 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSz11 As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripButton11 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents バラスト計算ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabControl4 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage7 As System.Windows.Forms.TabPage
+    Friend WithEvents GrpR1Y As System.Windows.Forms.GroupBox
+    Friend WithEvents TxtRSz1Y8 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSz1Y7 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSz1Y6 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSz1Y5 As System.Windows.Forms.TextBox
+    Friend WithEvents TxtRSz1Y4 As System.Windows.Forms.TextBox
+End Class
