@@ -65,7 +65,7 @@ Partial Module BRINERIACal
                 ' 0.866 = 23.09 and dH = 20 / 1.732 = 11.55. When Radians(θ) is 0, Sin is zero and
                 ' the Double division makes dL infinite.
                 dL = HBAtu / Sin(Radians(θ))
-                dH = HBAtu / Tan(Radians(θ))
+                dH = HBAtu / Math.Tan(Radians(θ))
 
                 Men(No).XH(0).X = Men(No).P(0).X + HBAtu
                 Men(No).XH(0).Y = Men(No).P(0).Y
@@ -108,7 +108,7 @@ Partial Module BRINERIACal
                 ' 23.09 and dH = 20 × 0.577 = 11.55. Abs makes both positive, so each line sets
                 ' the direction by its own sign.
                 dL = Abs(HBAtu / Cos(Radians(θ)))
-                dH = Abs(HBAtu * Tan(Radians(θ)))
+                dH = Abs(HBAtu * Math.Tan(Radians(θ)))
                 Men(No).XH(0).X = Men(No).P(0).X + HBAtu
                 ' The sloped edge rises by dH going +X from corner 0 and falls by dH going -X from
                 ' corner 1, hence +dH here and -dH at corner 1.
@@ -142,7 +142,7 @@ Partial Module BRINERIACal
                 ' These are the same offsets as shape 2, but the sloped edge is the one between
                 ' corners 2 and 3, so corners 0 and 1 stay square.
                 dL = Abs(HBAtu / Cos(Radians(θ)))
-                dH = Abs(HBAtu * Tan(Radians(θ)))
+                dH = Abs(HBAtu * Math.Tan(Radians(θ)))
                 Men(No).XH(0).X = Men(No).P(0).X + HBAtu
                 Men(No).XH(0).Y = Men(No).P(0).Y
                 Men(No).YH(0).X = Men(No).P(0).X
@@ -178,11 +178,11 @@ Partial Module BRINERIACal
                 ' previous contents. When Radians(θ) is 0, Sin and Tan are zero and dL and dH
                 ' become infinite.
                 dL = Abs(HBAtu / Sin(Radians(θ)))
-                dH = Abs(HBAtu / Tan(Radians(θ)))
+                dH = Abs(HBAtu / Math.Tan(Radians(θ)))
                 ' dL2 and dH2 are the sloped-edge pair of shape 2 (divide by Cos, multiply by
                 ' Tan). dL and dH are the slanted-edge pair of shape 1. All four pass through Abs.
                 Dim dL2 As Double = Abs(HBAtu / Cos(Radians(θ)))
-                Dim dH2 As Double = Abs(HBAtu * Tan(Radians(θ)))
+                Dim dH2 As Double = Abs(HBAtu * Math.Tan(Radians(θ)))
 
                 Men(No).XH(0).X = Men(No).P(0).X + HBAtu
                 Men(No).XH(0).Y = Men(No).P(0).Y
@@ -213,9 +213,9 @@ Partial Module BRINERIACal
                 ' Corners 0 to 2 only. Corner 0 sits on a sloped edge and corner 2 on a slanted
                 ' edge.
                 dL = Abs(HBAtu / Sin(Radians(θ)))
-                dH = Abs(HBAtu / Tan(Radians(θ)))
+                dH = Abs(HBAtu / Math.Tan(Radians(θ)))
                 Dim dL2 As Double = Abs(HBAtu / Cos(Radians(θ)))
-                Dim dH2 As Double = Abs(HBAtu * Tan(Radians(θ)))
+                Dim dH2 As Double = Abs(HBAtu * Math.Tan(Radians(θ)))
 
                 Men(No).XH(0).X = Men(No).P(0).X + HBAtu
                 Men(No).XH(0).Y = Men(No).P(0).Y + dH2
@@ -244,9 +244,9 @@ Partial Module BRINERIACal
                 ' Five corners, so P, XH, YH and SH need index 4. Corner 3 is on a slanted edge
                 ' and corner 4 on a sloped edge; corners 0 to 2 are square.
                 dL = Abs(HBAtu / Sin(Radians(θ)))
-                dH = Abs(HBAtu / Tan(Radians(θ)))
+                dH = Abs(HBAtu / Math.Tan(Radians(θ)))
                 Dim dL2 As Double = Abs(HBAtu / Cos(Radians(θ)))
-                Dim dH2 As Double = Abs(HBAtu * Tan(Radians(θ)))
+                Dim dH2 As Double = Abs(HBAtu * Math.Tan(Radians(θ)))
 
                 Men(No).XH(0).X = Men(No).P(0).X + HBAtu
                 Men(No).XH(0).Y = Men(No).P(0).Y
@@ -287,9 +287,9 @@ Partial Module BRINERIACal
                 ' Any Zo not matched above, negative values included, takes this five-corner
                 ' layout, with a slanted edge at corner 1 and a sloped edge at corner 4.
                 dL = Abs(HBAtu / Sin(Radians(θ)))
-                dH = Abs(HBAtu / Tan(Radians(θ)))
+                dH = Abs(HBAtu / Math.Tan(Radians(θ)))
                 Dim dL2 As Double = Abs(HBAtu / Cos(Radians(θ)))
-                Dim dH2 As Double = Abs(HBAtu * Tan(Radians(θ)))
+                Dim dH2 As Double = Abs(HBAtu * Math.Tan(Radians(θ)))
 
                 Men(No).XH(0).X = Men(No).P(0).X + HBAtu
                 Men(No).XH(0).Y = Men(No).P(0).Y
@@ -379,7 +379,7 @@ Partial Module BRINERIACal
                     ' These use the same formulas as the inner pass, so both passes agree for the
                     ' same θ and HBAtu; this shape again skips Abs.
                     dL = HBAtu / Sin(Radians(θ))
-                    dH = HBAtu / Tan(Radians(θ))
+                    dH = HBAtu / Math.Tan(Radians(θ))
 
                     Men(No).XH_B(0, BalSw).X = Men(No).SH(0).X - HBAtu
                     Men(No).XH_B(0, BalSw).Y = Men(No).SH(0).Y
@@ -417,7 +417,7 @@ Partial Module BRINERIACal
 
                 ElseIf Men(No).Zo = 2 Then
                     dL = Abs(HBAtu / Cos(Radians(θ)))
-                    dH = Abs(HBAtu * Tan(Radians(θ)))
+                    dH = Abs(HBAtu * Math.Tan(Radians(θ)))
 
                     Men(No).XH_B(0, BalSw).X = Men(No).SH(0).X - HBAtu
                     Men(No).XH_B(0, BalSw).Y = Men(No).SH(0).Y - dH
@@ -453,7 +453,7 @@ Partial Module BRINERIACal
 
                 ElseIf Men(No).Zo = 3 Then
                     dL = Abs(HBAtu / Cos(Radians(θ)))
-                    dH = Abs(HBAtu * Tan(Radians(θ)))
+                    dH = Abs(HBAtu * Math.Tan(Radians(θ)))
 
                     Men(No).XH_B(0, BalSw).X = Men(No).SH(0).X - HBAtu
                     Men(No).XH_B(0, BalSw).Y = Men(No).SH(0).Y
@@ -491,9 +491,9 @@ Partial Module BRINERIACal
                     ' These are the same slanted and sloped pairs as inner shape 4; only corners 0
                     ' to 2 are written.
                     dL = Abs(HBAtu / Sin(Radians(θ)))
-                    dH = Abs(HBAtu / Tan(Radians(θ)))
+                    dH = Abs(HBAtu / Math.Tan(Radians(θ)))
                     Dim dL2 As Double = Abs(HBAtu / Cos(Radians(θ)))
-                    Dim dH2 As Double = Abs(HBAtu * Tan(Radians(θ)))
+                    Dim dH2 As Double = Abs(HBAtu * Math.Tan(Radians(θ)))
 
                     Men(No).XH_B(0, BalSw).X = Men(No).SH(0).X - HBAtu
                     Men(No).XH_B(0, BalSw).Y = Men(No).SH(0).Y
@@ -521,9 +521,9 @@ Partial Module BRINERIACal
 
                 ElseIf Men(No).Zo = 5 Then
                     dL = Abs(HBAtu / Sin(Radians(θ)))
-                    dH = Abs(HBAtu / Tan(Radians(θ)))
+                    dH = Abs(HBAtu / Math.Tan(Radians(θ)))
                     Dim dL2 As Double = Abs(HBAtu / Cos(Radians(θ)))
-                    Dim dH2 As Double = Abs(HBAtu * Tan(Radians(θ)))
+                    Dim dH2 As Double = Abs(HBAtu * Math.Tan(Radians(θ)))
 
                     Men(No).XH_B(0, BalSw).X = Men(No).SH(0).X - HBAtu
                     Men(No).XH_B(0, BalSw).Y = Men(No).SH(0).Y - dH2
@@ -551,9 +551,9 @@ Partial Module BRINERIACal
 
                 ElseIf Men(No).Zo = 6 Then
                     dL = Abs(HBAtu / Sin(Radians(θ)))
-                    dH = Abs(HBAtu / Tan(Radians(θ)))
+                    dH = Abs(HBAtu / Math.Tan(Radians(θ)))
                     Dim dL2 As Double = Abs(HBAtu / Cos(Radians(θ)))
-                    Dim dH2 As Double = Abs(HBAtu * Tan(Radians(θ)))
+                    Dim dH2 As Double = Abs(HBAtu * Math.Tan(Radians(θ)))
 
                     Men(No).XH_B(0, BalSw).X = Men(No).SH(0).X - HBAtu
                     Men(No).XH_B(0, BalSw).Y = Men(No).SH(0).Y
@@ -597,9 +597,9 @@ Partial Module BRINERIACal
 
                 Else
                     dL = Abs(HBAtu / Sin(Radians(θ)))
-                    dH = Abs(HBAtu / Tan(Radians(θ)))
+                    dH = Abs(HBAtu / Math.Tan(Radians(θ)))
                     Dim dL2 As Double = Abs(HBAtu / Cos(Radians(θ)))
-                    Dim dH2 As Double = Abs(HBAtu * Tan(Radians(θ)))
+                    Dim dH2 As Double = Abs(HBAtu * Math.Tan(Radians(θ)))
 
                     Men(No).XH_B(0, BalSw).X = Men(No).SH(0).X - HBAtu
                     Men(No).XH_B(0, BalSw).Y = Men(No).SH(0).Y
@@ -686,7 +686,7 @@ Partial Module BRINERIACal
 
                     ElseIf Men(No).Zo = 1 Then
                         dL = HBAtu / Sin(Radians(θ))
-                        dH = HBAtu / Tan(Radians(θ))
+                        dH = HBAtu / Math.Tan(Radians(θ))
 
                         Men(No).XH_B(0, BalSw).X = Men(No).SH(0).X - HBAtu
                         Men(No).XH_B(0, BalSw).Y = Men(No).SH(0).Y
@@ -756,7 +756,7 @@ Partial Module BRINERIACal
 
                     ElseIf Men(No).Zo = 1 Then
                         dL = HBAtu / Sin(Radians(θ))
-                        dH = HBAtu / Tan(Radians(θ))
+                        dH = HBAtu / Math.Tan(Radians(θ))
 
                         Men(No).XH_B(0, BalSw).X = Men(No).SH(0).X - HBAtu
                         Men(No).XH_B(0, BalSw).Y = Men(No).SH(0).Y

@@ -592,4 +592,45 @@ Proc_Exit:
         '*****************************************************
 Proc_Exit:
     End Function
+
+    ''' <summary>プログラムのフォルダ</summary>
+    Public Function GetAppPath() As String
+        Return My.Application.Info.DirectoryPath
+    End Function
+
+    ''' <summary>現在のユーザーのレジストリ(文字列)。無ければ ""</summary>
+    Public Function GetRegValue(ByVal KeyName As String, ByVal ValueName As String) As String
+        Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName)
+            If k Is Nothing Then Return ""
+            Return CStr(k.GetValue(ValueName, ""))
+        End Using
+    End Function
+
+    Public Sub SetRegValue(ByVal KeyName As String, ByVal ValueName As String, ByVal Value As String)
+        Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName)
+            k.SetValue(ValueName, Value, Microsoft.Win32.RegistryValueKind.String)
+        End Using
+    End Sub
+
+    ''' <summary>現在のユーザーのレジストリ(DWORD)。無ければ 0</summary>
+    Public Function GetRegWORD(ByVal KeyName As String, ByVal ValueName As String) As Integer
+        Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyName)
+            If k Is Nothing Then Return 0
+            Return CInt(k.GetValue(ValueName, 0))
+        End Using
+    End Function
+
+    Public Sub SetRegWORD(ByVal KeyName As String, ByVal ValueName As String, ByVal Value As Integer)
+        Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyName)
+            k.SetValue(ValueName, Value, Microsoft.Win32.RegistryValueKind.DWord)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Changes the current drive. A path with no drive letter (this system has none) leaves it.
+    ''' </summary>
+    Public Sub ChDrive(ByVal Drive As String)
+        If Drive Like "[A-Za-z]:*" Then FileSystem.ChDrive(Drive)
+    End Sub
+
 End Module

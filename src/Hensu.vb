@@ -1200,4 +1200,22 @@ Module Hensu
         End Sub
     End Structure
 
+    '---- ライセンス
+    Public SP_MODE As Integer               '-1:評価版
+    Public NetMode As Integer               '0:ｽｰﾊﾟｰﾌﾟﾛ 1:ﾊｰﾄﾞﾌﾟﾛﾃｸﾄ 2:ｳｪﾌﾞﾗｲｾﾝｽ -1:無し
+    Public Srial_No As String = ""
+    Public key_tbl(35) As String
+    Public g_WebLicense As AECLicense2.Class1
+    Public oSuperPro As Superpro
+    Public g_UserName As String = ""
+    Public g_UserID As String = ""
+    Public g_UserPass As String = ""
+    Public g_UserPcno As String = ""
+    Public g_PDC As Integer
+    Public g_ModeFlag As Integer
+    Public LMDate As String = ""            '利用期限
+    Public TDDate As String = ""
+    Public g_VerCheckFlag As Boolean        '起動時に最新ﾊﾞｰｼﾞｮﾝをチェック
+    Public AUTO_SW As Boolean               '終了時の保存確認をしない
+
 End Module

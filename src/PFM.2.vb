@@ -1,4 +1,7 @@
 Partial Module PFM
+    '面の種類(Men.Type)と部位(Men.Zo)
+    Const ケーソン As Integer = 0, 隔室 As Integer = 1, フーチング As Integer = 2, 底面台形部 As Integer = 4
+    Const 全体 As Integer = 0, 堤体 As Integer = 1, 遊水部 As Integer = 2
     ''' <summary>
     ''' Computes area, height, volume, centroid and volume moments for every part in Men and stores
     ''' them on that part; nothing is totalled here. When FNumPdt is above 0 the same steps are also

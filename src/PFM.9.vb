@@ -8,16 +8,16 @@ Partial Module PFM
     ''' </summary>
     Function Put_GHosei3(ByVal Title_ As String, ByVal W0_ As Double, ByVal W1_ As Double, ByVal W2_ As Double, ByVal W3_ As Double, ByVal WG0_ As PointF_, ByVal WG1_ As PointF_, ByVal WG2_ As PointF_, ByVal WG3_ As PointF_, ByRef W_ As Double, ByRef WG_ As PointF_, ByRef G_ As PointF_, ByVal FnumPdt As Integer) As Object
 
-        W_ = funMarume(W0_ + W1_ + W2_ + W3_)
-        WG_.X = funMarume(WG0_.X + WG1_.X + WG2_.X + WG3_.X)
-        WG_.Y = funMarume(WG0_.Y + WG1_.Y + WG2_.Y + WG3_.Y)
-        WG_.Z = funMarume(WG0_.Z + WG1_.Z + WG2_.Z + WG3_.Z)
+        W_ = funMarume(W0_ + W1_ + W2_ + W3_, 0.001)
+        WG_.X = funMarume(WG0_.X + WG1_.X + WG2_.X + WG3_.X, 0.001)
+        WG_.Y = funMarume(WG0_.Y + WG1_.Y + WG2_.Y + WG3_.Y, 0.001)
+        WG_.Z = funMarume(WG0_.Z + WG1_.Z + WG2_.Z + WG3_.Z, 0.001)
         ' With a total weight at or below 1e-6, G_ is not assigned and keeps whatever the caller
         ' passed in. For example, W 200 and ΣW·X 1000 give Gx 5.000.
         If W_ > 0.000001 Then
-            G_.X = funMarume(WG_.X / W_)
-            G_.Y = funMarume(WG_.Y / W_)
-            G_.Z = funMarume(WG_.Z / W_)
+            G_.X = funMarume(WG_.X / W_, 0.001)
+            G_.Y = funMarume(WG_.Y / W_, 0.001)
+            G_.Z = funMarume(WG_.Z / W_, 0.001)
         End If
         ' A file number of 0 or less skips the report, but the sums and G_ are still produced.
         If FnumPdt > 0 Then
@@ -151,7 +151,7 @@ Partial Module PFM
             Next
             If B * Tan.SeaWater > 0.000000001 Then
                 ' For example, W 2020, B 100 and SeaWater 10.1 give 2020 / 1010 = 2.000.
-                KissuiL = funMarume(W_ / (B * Tan.SeaWater))
+                KissuiL = funMarume(W_ / (B * Tan.SeaWater), 0.001)
             End If
             If FnumPdt > 0 Then
                 PrintLine(FnumPdt, "$0  KiNoFu.pfm")
@@ -173,14 +173,14 @@ Partial Module PFM
                 End If
             Next
             ' G_ is only printed and does not enter the draught.
-            G_ = funMarume(G(0) + G(1))
+            G_ = funMarume(G(0) + G(1), 0.001)
             ' This always sums both indices 0 and 1, whatever Fuflg is. The lines printed below
             ' show only the pairs that Fuflg selects.
-            KissuiG = funMarume(KF(0).V + KFH(0).V + KF(1).V + KFH(1).V)
+            KissuiG = funMarume(KF(0).V + KFH(0).V + KF(1).V + KFH(1).V, 0.001)
             If LBP * Tan.SeaWater > 0.000000001 Then
                 ' For example, W 2020, KissuiG 2, SeaWater 10.1 and LBP 100 give (2020 - 20.2) /
                 ' 1010 = 1.980.
-                KissuiL = funMarume((W_ - KissuiG * Tan.SeaWater) / (LBP * Tan.SeaWater))
+                KissuiL = funMarume((W_ - KissuiG * Tan.SeaWater) / (LBP * Tan.SeaWater), 0.001)
             End If
             If FnumPdt > 0 Then
                 PrintLine(FnumPdt, "$0  KiFu.pfm")
@@ -230,15 +230,15 @@ Partial Module PFM
                     G2(Men(i).Zo) = Men(i).SA
                 End If
             Next
-            G_2 = funMarume(G2(0) + G2(1))
-            KissuiG = funMarume(KF(0).V + KFH(0).V + KF(1).V + KFH(1).V)
+            G_2 = funMarume(G2(0) + G2(1), 0.001)
+            KissuiG = funMarume(KF(0).V + KFH(0).V + KF(1).V + KFH(1).V, 0.001)
             ' KissuiM is only printed and does not enter the draught.
-            KissuiM = funMarume(LBP * Atu.Mat)
-            KissuiG2 = funMarume(G_2 * Atu.Mat)
+            KissuiM = funMarume(LBP * Atu.Mat, 0.001)
+            KissuiG2 = funMarume(G_2 * Atu.Mat, 0.001)
             If LBP * Tan.SeaWater > 0.000000001 Then
                 ' For example, W 2020, KissuiG 2, G_2 10 and Mat 0.5 give KissuiG2 5. The draught
                 ' is then (2020 - 20.2 - 50.5) / 1010 = 1.930.
-                KissuiL = funMarume((W_ - KissuiG * Tan.SeaWater - KissuiG2 * Tan.SeaWater) / (LBP * Tan.SeaWater))
+                KissuiL = funMarume((W_ - KissuiG * Tan.SeaWater - KissuiG2 * Tan.SeaWater) / (LBP * Tan.SeaWater), 0.001)
             End If
             If FnumPdt > 0 Then
                 PrintLine(FnumPdt, "$0  KiFuMat.pfm")
@@ -300,7 +300,7 @@ Partial Module PFM
         ' below, so the two stay consistent.
         If Atu.Mat > 0.0001 Then MKangen = Atu.Mat
         ' For example, KTakasa 5.0, Mat 0.5 and K_ 3.0 give 2.5.
-        Kangen_ = funMarume(TKangen + MKangen - K_)
+        Kangen_ = funMarume(TKangen + MKangen - K_, 0.001)
         If FNumPdt > 0 Then
             If Atu.Mat > 0.0001 Then
                 PrintLine(FNumPdt, "$0  Kangenmat.pfm")
@@ -337,7 +337,7 @@ Partial Module PFM
         ' The off test looks at SuetukeSuisin, not at SuetukeLimit.
         If SuetukeSuisin < 0.001 Then Return 0
         ' For example, SuetukeSuisin 8.0 and K_ 6.5 give a margin of 1.5.
-        Suetuke_ = funMarume(SuetukeSuisin - K_)
+        Suetuke_ = funMarume(SuetukeSuisin - K_, 0.001)
         If FNumPdt > 0 Then
             PrintLine(FNumPdt, "$0  Suetuke.pfm")
             PrintLine(FNumPdt, "00  " & Format_DP(6, 3, SuetukeSuisin))

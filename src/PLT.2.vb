@@ -1224,7 +1224,7 @@ Partial Module PLT
         PrintLine(FNO1, BRINERIA_PATH & "\" & "Test平面図.PLT")
         ' The DXF goes to BRINERIA_DATA_PATH rather than BRINERIA_PATH. It is named from BRINERIA_FILE without
         ' its extension, plus 平面図.DXF; for example, BRINERIA_FILE = site01.dat gives site01平面図.DXF.
-        PrintLine(FNO1, BRINERIA_DATA_PATH & "\" & IO.Path.GetFileNameWithoutExtension(BRINERIA_FILE) & "平面図.DXF")
+        PrintLine(FNO1, BRINERIA_DATA_PATH & "\" & System.IO.Path.GetFileNameWithoutExtension(BRINERIA_FILE) & "平面図.DXF")
         FileClose(FNO1)
 
         Dim myP As System.Diagnostics.Process

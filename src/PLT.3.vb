@@ -1346,7 +1346,7 @@ Partial Module PLT
         ' This must be the path opened at the start of the function. The plot file is already
         ' closed at this point, so its contents are complete on disk before the tool starts.
         PrintLine(ff2, BRINERIA_PATH & "\Test平面図Slit.PLT")
-        PrintLine(ff2, BRINERIA_DATA_PATH + "\" + IO.Path.GetFileNameWithoutExtension(BRINERIA_FILE) + "平面図Slit.DXF")
+        PrintLine(ff2, BRINERIA_DATA_PATH + "\" + System.IO.Path.GetFileNameWithoutExtension(BRINERIA_FILE) + "平面図Slit.DXF")
         'リリース
         FileClose(ff2)
         Dim pp As Process  'プロセスクラス

@@ -51,7 +51,7 @@ Partial Module PZK
         ' OpenMode.Output replaces any existing file of the same name.
         FileOpen(Filenum, Hensu.BRINERIA_PATH & "\25平面図座標.pdt", OpenMode.Output)
         buf = "平面図座標" : PrintLine(Filenum, buf)
-        buf = CalTool.DateTimeforPrn2(IO.Path.GetFileNameWithoutExtension(Hensu.BRINERIA_FILE)) : PrintLine(Filenum, buf)
+        buf = CalTool.DateTimeforPrn2(System.IO.Path.GetFileNameWithoutExtension(Hensu.BRINERIA_FILE)) : PrintLine(Filenum, buf)
         buf = "$N1 " & "平面図(座標)" : PrintLine(Filenum, buf)
         buf = "$0  1行.pfm           平面図座標.pzk" : PrintLine(Filenum, buf)
         buf = "00  平面図座標" : PrintLine(Filenum, buf)

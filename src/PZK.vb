@@ -14,7 +14,7 @@ Partial Module PZK
         PrintLine(no, "平面図")
         ' The second line holds what DateTimeforPrn2 builds from the project file name, with its
         ' folder and extension removed.
-        PrintLine(no, DateTimeforPrn2(IO.Path.GetFileNameWithoutExtension(BRINERIA_FILE)))
+        PrintLine(no, DateTimeforPrn2(System.IO.Path.GetFileNameWithoutExtension(BRINERIA_FILE)))
         PrintLine(no, "$N0 平面図")
         PrintLine(no, "$0  1行.pfm           平面図.pzk")
         PrintLine(no, "00  平面図")

@@ -134,4 +134,47 @@ Module basHaspCheck
 
     End Function
 
+    ''' <summary>
+    ''' Reads AECPRO.KEY in the program's folder as FrmSrial writes it: 12 coded characters, then
+    ''' the NetMode line. Srial_No is decoded as funLogin does. No file means evaluation (-1).
+    ''' </summary>
+    Public Sub GetNetMode()
+        Dim fil_nam As String = GetAppPath() & "\AECPRO.KEY"
+        Dim i As Integer
+        NetMode = -1
+        Srial_No = ""
+        If Not System.IO.File.Exists(fil_nam) Then Exit Sub
+        For i = 0 To 35
+            key_tbl(i) = Mid("IZDWQEHCR5PKMS3XJ1GOF098TANYVLB4U672", i + 1, 1)
+        Next i
+        Using sFile As New System.IO.StreamReader(fil_nam)
+            Dim strSerial As String = sFile.ReadLine()
+            For i = 1 To Len(strSerial)
+                Dim c As Integer = Asc(Mid(strSerial, i, 1))
+                If c >= Asc("0") And c <= Asc("9") Then Srial_No = Srial_No & key_tbl(c - 48)
+                If c >= Asc("A") And c <= Asc("Z") Then Srial_No = Srial_No & key_tbl(c - 55)
+            Next i
+            NetMode = Val(sFile.ReadLine())
+        End Using
+    End Sub
+
+    ''' <summary>The serial must be 12 characters of 0-9 and A-Z; a wrong one is reported.</summary>
+    Public Function funChkSrial(ByVal Srial As String) As Boolean
+        If Srial Like "????????????" AndAlso Not Srial Like "*[!0-9A-Z]*" Then Return True
+        MsgBox("シリアル番号が正しくありません。" & vbCrLf & "英数字12桁で入力してください。", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "入力エラー")
+        Return False
+    End Function
+
+    ''' <summary>スーパープロ(ドングル)の確認: 見つからなければ評価版(-1)</summary>
+    Public Sub Sp_Pro_Env()
+        SP_MODE = If(oSuperPro.FindKey(ProgramNum), 1, -1)
+    End Sub
+
+    ''' <summary>Tells of the licence's term when one is in force; evaluation mode says nothing.</summary>
+    Public Sub Expiry_Msg(ByVal frm As Form)
+        If SP_MODE > 0 AndAlso LMDate <> "" Then
+            MessageBox.Show(frm, "ライセンスの利用期限は " & LMDate & " です。" & If(TDDate <> "", vbCrLf & "更新日: " & TDDate, ""), "利用期限", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
+    End Sub
+
 End Module

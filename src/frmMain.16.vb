@@ -232,9 +232,9 @@ Partial Public Class frmMain
         TabControl2.TabPages(3).Enabled = False
         TabControl2.TabPages(4).Enabled = False
         If Opt.Name = OptKtype1.Name Then
-            PictureBox7.ImageLocation = BRINERIA_PATH & "\Material\Ｍケーソン形状0.PNG"
+            PictureBox7.ImageLocation = BRINERIA_PATH & "/Material/Ｍケーソン形状0.PNG"
         ElseIf Opt.Name = OptKtype2.Name Then
-            PictureBox7.ImageLocation = BRINERIA_PATH & "\Material\Ｍケーソン形状1.PNG"
+            PictureBox7.ImageLocation = BRINERIA_PATH & "/Material/Ｍケーソン形状1.PNG"
 
             GrpR1Y.Enabled = True
             TxtYH.Enabled = True
@@ -243,15 +243,15 @@ Partial Public Class frmMain
 
             TabControl2.TabPages(3).Enabled = True
         ElseIf Opt.Name = OptKtype3.Name Then
-            PictureBox7.ImageLocation = BRINERIA_PATH & "\Material\Ｍケーソン形状2.PNG"
+            PictureBox7.ImageLocation = BRINERIA_PATH & "/Material/Ｍケーソン形状2.PNG"
 
             TabControl2.TabPages(4).Enabled = True
         ElseIf Opt.Name = OptKtype4.Name Then
-            PictureBox7.ImageLocation = BRINERIA_PATH & "\Material\Ｍケーソン形状3.PNG"
+            PictureBox7.ImageLocation = BRINERIA_PATH & "/Material/Ｍケーソン形状3.PNG"
             TxtSokuIkei.Enabled = True
             TabControl2.TabPages(2).Enabled = True
         ElseIf Opt.Name = OptKtype5.Name Then
-            PictureBox7.ImageLocation = BRINERIA_PATH & "\Material\Ｍケーソン形状4.PNG"
+            PictureBox7.ImageLocation = BRINERIA_PATH & "/Material/Ｍケーソン形状4.PNG"
 
             GrpR1Y.Enabled = True
             TxtYH.Enabled = True
@@ -451,28 +451,28 @@ Partial Public Class frmMain
     '傾斜部
     Private Sub TxtKeisyaSoku_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtKeisyaSoku.GotFocus
         ' Each inclined-wall field shows its own diagram while it has focus.
-        PictureBox8.ImageLocation = BRINERIA_PATH & "\Material\M傾斜傾斜壁.png"
+        PictureBox8.ImageLocation = BRINERIA_PATH & "/Material/M傾斜傾斜壁.png"
         PictureBox8.Load()
 
         ToolStripStatusLabel1.Text = "傾斜部壁厚を入力します"
     End Sub
 
     Private Sub TxtKeisyaDo_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtKeisyaDo.GotFocus
-        PictureBox8.ImageLocation = BRINERIA_PATH & "\Material\M傾斜角.png"
+        PictureBox8.ImageLocation = BRINERIA_PATH & "/Material/M傾斜角.png"
         PictureBox8.Load()
 
         ToolStripStatusLabel1.Text = "傾斜角(度)を入力します"
     End Sub
 
     Private Sub TxtKeisyaEnchoku_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtKeisyaEnchoku.GotFocus
-        PictureBox8.ImageLocation = BRINERIA_PATH & "\Material\M傾斜鉛直長.png"
+        PictureBox8.ImageLocation = BRINERIA_PATH & "/Material/M傾斜鉛直長.png"
         PictureBox8.Load()
 
         ToolStripStatusLabel1.Text = "傾斜部鉛直長さ(m)を入力します"
     End Sub
 
     Private Sub TxtKeisyaSizumi_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtKeisyaSizumi.GotFocus
-        PictureBox8.ImageLocation = BRINERIA_PATH & "\Material\M傾斜第一しずみ.png"
+        PictureBox8.ImageLocation = BRINERIA_PATH & "/Material/M傾斜第一しずみ.png"
         PictureBox8.Load()
 
         ToolStripStatusLabel1.Text = "第一隔壁しずみ(m)を入力します"

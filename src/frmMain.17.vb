@@ -14,31 +14,31 @@ Partial Public Class frmMain
     Private Sub TxtSlitH_GotFocus(sender As Object, e As EventArgs) Handles TxtSlitH.GotFocus
         ' Load() reads the file right away, on the UI thread. A missing file under
         ' BRINERIA_PATH\Material raises its error in this handler.
-        PictureBox9.ImageLocation = BRINERIA_PATH & "\Material\Mスリット幅縦.png"
+        PictureBox9.ImageLocation = BRINERIA_PATH & "/Material/Mスリット幅縦.png"
         PictureBox9.Load()
         ToolStripStatusLabel1.Text = "スリット長さを入力します"
     End Sub
 
     Private Sub TxtSlitKatan_GotFocus(sender As Object, e As EventArgs) Handles TxtSlitKatan.GotFocus
-        PictureBox9.ImageLocation = BRINERIA_PATH & "\Material\Mスリット下端位置.png"
+        PictureBox9.ImageLocation = BRINERIA_PATH & "/Material/Mスリット下端位置.png"
         PictureBox9.Load()
         ToolStripStatusLabel1.Text = "スリット下端位置を入力します"
     End Sub
 
     Private Sub TxtSlitKyori_GotFocus(sender As Object, e As EventArgs) Handles TxtSlitKyori.GotFocus
-        PictureBox9.ImageLocation = BRINERIA_PATH & "\Material\Mスリット間隔A.png"
+        PictureBox9.ImageLocation = BRINERIA_PATH & "/Material/Mスリット間隔A.png"
         PictureBox9.Load()
         ToolStripStatusLabel1.Text = "スリット間距離Ａを入力します"
     End Sub
 
     Private Sub TxtSlitB_GotFocus(sender As Object, e As EventArgs) Handles TxtSlitB.GotFocus
-        PictureBox9.ImageLocation = BRINERIA_PATH & "\Material\Mスリット幅横.png"
+        PictureBox9.ImageLocation = BRINERIA_PATH & "/Material/Mスリット幅横.png"
         PictureBox9.Load()
         ToolStripStatusLabel1.Text = "スリット幅を入力します"
     End Sub
 
     Private Sub TxtSlitKankaku_GotFocus(sender As Object, e As EventArgs) Handles TxtSlitKankaku.GotFocus
-        PictureBox9.ImageLocation = BRINERIA_PATH & "\Material\Mスリット間隔B.png"
+        PictureBox9.ImageLocation = BRINERIA_PATH & "/Material/Mスリット間隔B.png"
         PictureBox9.Load()
         ToolStripStatusLabel1.Text = "スリット間距離Ｂを入力します"
     End Sub

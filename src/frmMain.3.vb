@@ -7,7 +7,7 @@ Partial Public Class frmMain
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = My.Application.Info.Title & " Ver." & SystemVer & " - 無題"
 
-        g_WebLicense = New GARDENIALicense2.Class1
+        g_WebLicense = New AECLicense2.Class1
         oSuperPro = New Superpro()
         'SPMODEの設定  SPMODE=0の時ｽｰﾊﾟｰﾌﾟﾛ使用
         '              SPMODE=1の時ﾊｰﾋﾟｰ使用
@@ -17,11 +17,11 @@ Partial Public Class frmMain
         ' A NetMode of 99 is handled the same as web licence mode 2.
         If NetMode = 99 Then NetMode = 2
 
-        g_UserName = GetRegValue("Software\GARDENIA Applications\GARDENIALicense2", "NAME")
-        g_UserID = GetRegValue("Software\GARDENIA Applications\GARDENIALicense2\DRALEZA", "UID")
-        g_PDC = GetRegWORD("Software\GARDENIA Applications\GARDENIALicense2\DRALEZA", "PDC")
-        g_UserPass = GetRegValue("Software\GARDENIA Applications\GARDENIALicense2\DRALEZA", "PKEY")
-        g_UserPcno = GetRegValue("Software\GARDENIA Applications\GARDENIALicense2", "PCNO")
+        g_UserName = GetRegValue("Software\AEC Applications\AECLicense2", "NAME")
+        g_UserID = GetRegValue("Software\AEC Applications\AECLicense2\DRALEZA", "UID")
+        g_PDC = GetRegWORD("Software\AEC Applications\AECLicense2\DRALEZA", "PDC")
+        g_UserPass = GetRegValue("Software\AEC Applications\AECLicense2\DRALEZA", "PKEY")
+        g_UserPcno = GetRegValue("Software\AEC Applications\AECLicense2", "PCNO")
 
         Select Case NetMode
             Case 0          'ネットプロテクト無し
@@ -89,17 +89,17 @@ Partial Public Class frmMain
 
         ' The shape picture is chosen by KType, so KType must already be set by Syokika. Load
         ' reads the file synchronously, so a missing file fails here at startup.
-        PictureBox7.ImageLocation = BRINERIA_PATH & "\Material\Ｍケーソン形状" & KType & ".PNG"
+        PictureBox7.ImageLocation = BRINERIA_PATH & "/Material/Ｍケーソン形状" & KType & ".PNG"
         PictureBox7.Load()
-        PictureBox11.ImageLocation = BRINERIA_PATH & "\Material\M許容値.png"
+        PictureBox11.ImageLocation = BRINERIA_PATH & "/Material/M許容値.png"
         PictureBox11.Load()
-        PictureBox10.ImageLocation = BRINERIA_PATH & "\Material\M異形部.png"
+        PictureBox10.ImageLocation = BRINERIA_PATH & "/Material/M異形部.png"
         PictureBox10.Load()
-        PictureBox5.ImageLocation = BRINERIA_PATH & "\Material\Mケーソン高さ.png"
+        PictureBox5.ImageLocation = BRINERIA_PATH & "/Material/Mケーソン高さ.png"
         PictureBox5.Load()
-        PictureBox9.ImageLocation = BRINERIA_PATH & "\Material\Mスリット幅縦.png"
+        PictureBox9.ImageLocation = BRINERIA_PATH & "/Material/Mスリット幅縦.png"
         PictureBox9.Load()
-        PictureBox8.ImageLocation = BRINERIA_PATH & "\Material\M傾斜傾斜壁.png"
+        PictureBox8.ImageLocation = BRINERIA_PATH & "/Material/M傾斜傾斜壁.png"
         PictureBox8.Load()
 
         Label104.Text = "X" & "参考値"
@@ -107,11 +107,11 @@ Partial Public Class frmMain
         Label106.Text = "Z" & "参考値"
 
         ReDim GcImg(2)
-        GcImg(0) = New Bitmap(BRINERIA_PATH & "\Material\G_BAR.GIF")
-        GcImg(1) = New Bitmap(BRINERIA_PATH & "\Material\G_ON.GIF")
-        GcImg(2) = New Bitmap(BRINERIA_PATH & "\Material\G_OFF.GIF")
+        GcImg(0) = New Bitmap(BRINERIA_PATH & "/Material/G_BAR.GIF")
+        GcImg(1) = New Bitmap(BRINERIA_PATH & "/Material/G_ON.GIF")
+        GcImg(2) = New Bitmap(BRINERIA_PATH & "/Material/G_OFF.GIF")
 
-        Make_Grid_任意荷重(GardeNia_GRID任意荷重)
+        Make_Grid_任意荷重(AeC_GRID任意荷重)
         Call ResultSyokia()
         ToolStripButton8.Checked = False
         ToolStripButton9.Checked = True
@@ -180,7 +180,7 @@ Partial Public Class frmMain
     ''' Rows 2J+1 and 2J+2 hold the distance before slit J and its width, so the 13 rows hold at
     ''' most six slits.
     ''' </summary>
-    Private Sub MakeAndSet_Grid_Slit(ByVal Grid As GARDENIA_GRID)
+    Private Sub MakeAndSet_Grid_Slit(ByVal Grid As AEC_GRID)
         'スリット部詳細の設定
         Grid.DefaultCellStyle.Font = New Font("ＭＳ ゴシック", 11) '2005/05/26 追加 
         Dim vWidth As Single
@@ -190,7 +190,7 @@ Partial Public Class frmMain
         vHeight = 0
         Grid.Set_GridofRowCount_TxtAll(GetRNum1())
         Grid.RowCount = 13
-        Grid.GARDENIA_RowCount = 13
+        Grid.AEC_RowCount = 13
 
         Grid.RowHeadersWidth = 240
         vWidth = Grid.RowHeadersWidth
@@ -233,7 +233,7 @@ Partial Public Class frmMain
         Grid.Rows(11).HeaderCell.Value = "スリット間距離Ｂ⑤～⑥(m)"
         Grid.Rows(12).HeaderCell.Value = "スリット幅⑥(m)"
         Grid.RowHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        Grid.GARDENIA_LineNoFlag = False
+        Grid.AEC_LineNoFlag = False
 
         Dim MaxCol As Integer
         MaxCol = Grid.ColumnCount
@@ -271,7 +271,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Reads the grid back into SlitPar and recomputes BSoutai, the position of each slit.
     ''' </summary>
-    Private Sub Get_Grid_Slit(ByVal Grid As GARDENIA_GRID)
+    Private Sub Get_Grid_Slit(ByVal Grid As AEC_GRID)
         'スリット部詳細の情報をグリッドからSlitParに設定する
         Dim I, J As Integer
         For I = 0 To Grid.ColumnCount - 1
@@ -296,7 +296,7 @@ Partial Public Class frmMain
         Next I
     End Sub
 
-    Private Sub Set_Grid_SlitNum(ByVal Grid As GARDENIA_GRID, ByVal SlitNum As Integer, ByVal SKKyori As Double, ByVal SlitHaba As Double, ByVal SlitKan As Double)
+    Private Sub Set_Grid_SlitNum(ByVal Grid As AEC_GRID, ByVal SlitNum As Integer, ByVal SKKyori As Double, ByVal SlitHaba As Double, ByVal SlitKan As Double)
         '各室のスリット数
         '各室のスリット幅
         '各室のスリット間隔
@@ -325,12 +325,75 @@ Partial Public Class frmMain
             Next J
         Next I
     End Sub
+
+    ''' <summary>
+    ''' Builds the 任意荷重 grid: one row per load EtcK(0) to EtcK(4), with the columns 使用 (1 or
+    ''' 0), 名称, W, G.X, G.Y and G.Z.
+    ''' </summary>
+    Private Sub Make_Grid_任意荷重(ByVal Grid As AEC_GRID)
+        Dim I As Integer
+        Dim Title() As String = {"使用", "名称", "W(kN)", "G.X(m)", "G.Y(m)", "G.Z(m)"}
+        Grid.DefaultCellStyle.Font = New Font("ＭＳ ゴシック", 11)
+        Grid.Set_GridofRowCount_TxtAll(Title.Length)
+        Grid.RowCount = EtcK.Length
+        Grid.AEC_RowCount = EtcK.Length
+        Grid.RowHeadersWidth = 60
+        For I = 0 To Title.Length - 1
+            Grid.Columns(I).HeaderText = Title(I)
+            Grid.Columns(I).Width = If(I = 1, 120, 70)
+            If I <> 1 Then Grid.Set_KetaMoji(I, If(I = 0, "#0", "#0.000"), True)
+        Next I
+        For I = 0 To Grid.RowCount - 1
+            Grid.Rows(I).HeaderCell.Value = "荷重" & CStr(I + 1)
+        Next I
+        Grid.Width = Grid.RowHeadersWidth + 120 + 70 * 5 + 5
+        Grid.Height = Grid.ColumnHeadersHeight + Grid.Rows(0).Height * Grid.RowCount + 5
+        Grid.AEC_LineNoFlag = False
+        Grid.StandardTab = True
+        Set_Grid_任意荷重(Grid)
+    End Sub
+
+    ''' <summary>Shows EtcK in the 任意荷重 grid.</summary>
+    Private Sub Set_Grid_任意荷重(ByVal Grid As AEC_GRID)
+        For I As Integer = 0 To Grid.RowCount - 1
+            Grid.Rows(I).Cells(0).Value = Format(EtcK(I).Flg, "0")
+            Grid.Rows(I).Cells(1).Value = EtcK(I).Name
+            Grid.Rows(I).Cells(2).Value = Format(EtcK(I).W, "0.000")
+            Grid.Rows(I).Cells(3).Value = Format(EtcK(I).G.X, "0.000")
+            Grid.Rows(I).Cells(4).Value = Format(EtcK(I).G.Y, "0.000")
+            Grid.Rows(I).Cells(5).Value = Format(EtcK(I).G.Z, "0.000")
+        Next I
+    End Sub
+
+    ''' <summary>
+    ''' Reads the 任意荷重 grid into EtcK. With CKSw set, a load that differs from EtcK is left as
+    ''' it was and 1 is returned, as the other checks in GetValue do.
+    ''' </summary>
+    Private Function Get_Grid_任意荷重(ByVal Grid As AEC_GRID, ByVal CKSw As Integer) As Integer
+        Dim Ret As Integer = 0
+        For I As Integer = 0 To Grid.RowCount - 1
+            Dim K As ETCKajyuPara
+            K.Flg = IIf(Val(Grid.Rows(I).Cells(0).Value & "") = 1, 1, 0)
+            K.Name = Grid.Rows(I).Cells(1).Value & ""
+            K.W = funMarume(Val(Grid.Rows(I).Cells(2).Value & ""), 0.001, 0)
+            K.G.X = funMarume(Val(Grid.Rows(I).Cells(3).Value & ""), 0.001, 0)
+            K.G.Y = funMarume(Val(Grid.Rows(I).Cells(4).Value & ""), 0.001, 0)
+            K.G.Z = funMarume(Val(Grid.Rows(I).Cells(5).Value & ""), 0.001, 0)
+            If CKSw = 0 OrElse (K.Flg = EtcK(I).Flg AndAlso K.Name = EtcK(I).Name AndAlso Math.Abs(K.W - EtcK(I).W) < 0.000001 _
+                    AndAlso Math.Abs(K.G.X - EtcK(I).G.X) < 0.000001 AndAlso Math.Abs(K.G.Y - EtcK(I).G.Y) < 0.000001 AndAlso Math.Abs(K.G.Z - EtcK(I).G.Z) < 0.000001) Then
+                EtcK(I) = K
+            Else
+                Ret = 1
+            End If
+        Next I
+        Return Ret
+    End Function
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If MessageBox.Show("一括指定項目をスリット詳細グリッドに反映させます。よろしいですか？", "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
-            Set_Grid_SlitNum(GardeNia_GRIDスリット部, Val(TxtSlitN.Text), Val(TxtSlitKyori.Text), Val(TxtSlitB.Text), Val(TxtSlitKankaku.Text))
+            Set_Grid_SlitNum(AeC_GRIDスリット部, Val(TxtSlitN.Text), Val(TxtSlitKyori.Text), Val(TxtSlitB.Text), Val(TxtSlitKankaku.Text))
             ' The grid is read straight back so that SlitPar and BSoutai match the bulk values at
             ' once.
-            Get_Grid_Slit(GardeNia_GRIDスリット部)
+            Get_Grid_Slit(AeC_GRIDスリット部)
         End If
     End Sub
 
@@ -342,7 +405,7 @@ Partial Public Class frmMain
                 DispAllHaba()
             Case 3 'スリット
                 ' The slit grid is rebuilt from SlitPar every time this tab is selected.
-                MakeAndSet_Grid_Slit(GardeNia_GRIDスリット部)
+                MakeAndSet_Grid_Slit(AeC_GRIDスリット部)
             Case Else
         End Select
     End Sub
@@ -535,7 +598,7 @@ Partial Public Class frmMain
         Txt9.Text = Format(RFu.Tuke, "0.000")
         Txt10.Text = Format(RFu.Hanti, "0.000")
 
-        Set_Grid_任意荷重(GardeNia_GRID任意荷重)
+        Set_Grid_任意荷重(AeC_GRID任意荷重)
 
         ' A value of 0 leaves the box unchecked. Any other value checks it.
         If KyuSyuSw = 0 Then '吸出し有り
@@ -659,7 +722,7 @@ Partial Public Class frmMain
         TxtBLimit.Text = Format(BLimit, "0.000")
 
         ' Rebuilt last, so the grid reflects the SlitPar that was just loaded or initialised.
-        MakeAndSet_Grid_Slit(GardeNia_GRIDスリット部)
+        MakeAndSet_Grid_Slit(AeC_GRIDスリット部)
     End Sub
 
 End Class

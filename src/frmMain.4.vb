@@ -712,4 +712,17 @@ Partial Public Class frmMain
 
     End Function
 
+    ''' <summary>
+    ''' 設計タブ幅更新: shows the total width in each direction (GetH) beside its label on both
+    ''' pages that carry one.
+    ''' </summary>
+    Public Sub DispAllHaba()
+        LblRAll.Text = "法線直角方向 = " & Format(GetH(0), "0.000") & " m"
+        Lbl1AllN.Text = "法線平行方向－通常 = " & Format(GetH(1), "0.000") & " m"
+        Lbl1AllY.Text = "法線平行方向－遊水部 = " & Format(GetH(2), "0.000") & " m"
+        LblRAll2.Text = LblRAll.Text
+        Lbl1AllN2.Text = Lbl1AllN.Text
+        Lbl1AllY2.Text = Lbl1AllY.Text
+    End Sub
+
 End Class

@@ -298,6 +298,13 @@ Partial Public Class frmMain
     Public y_min As Double
     Public y_max As Double
     Public z_scl As Double
+    Public z_scl_all As Double
+
+    '室内寸法の入力欄と、寸法図で矢印を付ける欄の番号(-1:無し)
+    Public DammyTxt() As TextBox
+    Public FocusA As Integer = -1
+    Public Focus1 As Integer = -1
+    Public FocusY As Integer = -1
     Public zx_min As Integer
     Public zx_max As Integer
     Public zy_min As Integer

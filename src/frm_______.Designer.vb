@@ -48,7 +48,7 @@ Partial Class frm隔壁部スリット
         Me.Label70 = New System.Windows.Forms.Label()
         Me.Label69 = New System.Windows.Forms.Label()
         Me.PictureBox9 = New System.Windows.Forms.PictureBox()
-        Me.GardeNia_GRID隔壁部スリット = New DRALEZA.GARDENIA_GRID()
+        Me.GardeNia_GRID隔壁部スリット = New AEC_GRID()
         Me.GroupBox14.SuspendLayout()
         Me.GroupBox13.SuspendLayout()
         CType(Me.PictureBox9, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -300,23 +300,23 @@ Partial Class frm隔壁部スリット
         '
         'GardeNia_GRID隔壁部スリット
         '
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_Cell_EditFlg = True
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_CellBackColorNotEdit = System.Drawing.Color.LightGray
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_CellColorCheckOn = System.Drawing.Color.LightGreen
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_CellForeColorNotEdit = System.Drawing.Color.Black
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_CellPst_ReadOnlyFlg = False
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_EnterFlg = False
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_GridName = ""
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_Gyo_CFlg = False
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_Gyo_Nmax = 0
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_HelpMsgCtl = Nothing
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_HelpMsgFlag = False
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_KeyCmdDelFlg = False
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_LeaveEv_Flg = 0
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_LineMenuFlag = False
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_LineNoFlag = False
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_RowCount = 0
-        Me.GardeNia_GRID隔壁部スリット.GARDENIA_SelectCellColor_Flg = False
+        Me.GardeNia_GRID隔壁部スリット.AEC_Cell_EditFlg = True
+        Me.GardeNia_GRID隔壁部スリット.AEC_CellBackColorNotEdit = System.Drawing.Color.LightGray
+        Me.GardeNia_GRID隔壁部スリット.AEC_CellColorCheckOn = System.Drawing.Color.LightGreen
+        Me.GardeNia_GRID隔壁部スリット.AEC_CellForeColorNotEdit = System.Drawing.Color.Black
+        Me.GardeNia_GRID隔壁部スリット.AEC_CellPst_ReadOnlyFlg = False
+        Me.GardeNia_GRID隔壁部スリット.AEC_EnterFlg = False
+        Me.GardeNia_GRID隔壁部スリット.AEC_GridName = ""
+        Me.GardeNia_GRID隔壁部スリット.AEC_Gyo_CFlg = False
+        Me.GardeNia_GRID隔壁部スリット.AEC_Gyo_Nmax = 0
+        Me.GardeNia_GRID隔壁部スリット.AEC_HelpMsgCtl = Nothing
+        Me.GardeNia_GRID隔壁部スリット.AEC_HelpMsgFlag = False
+        Me.GardeNia_GRID隔壁部スリット.AEC_KeyCmdDelFlg = False
+        Me.GardeNia_GRID隔壁部スリット.AEC_LeaveEv_Flg = 0
+        Me.GardeNia_GRID隔壁部スリット.AEC_LineMenuFlag = False
+        Me.GardeNia_GRID隔壁部スリット.AEC_LineNoFlag = False
+        Me.GardeNia_GRID隔壁部スリット.AEC_RowCount = 0
+        Me.GardeNia_GRID隔壁部スリット.AEC_SelectCellColor_Flg = False
         Me.GardeNia_GRID隔壁部スリット.AllowUserToAddRows = False
         Me.GardeNia_GRID隔壁部スリット.AllowUserToDeleteRows = False
         Me.GardeNia_GRID隔壁部スリット.AllowUserToResizeColumns = False
@@ -394,7 +394,7 @@ Partial Class frm隔壁部スリット
     Friend WithEvents TxtSlitN As TextBox
     Friend WithEvents Label77 As Label
     Friend WithEvents Label78 As Label
-    Friend WithEvents GardeNia_GRID隔壁部スリット As GARDENIA_GRID
+    Friend WithEvents GardeNia_GRID隔壁部スリット As AEC_GRID
     Friend WithEvents Button2 As Button
     Friend WithEvents Button3 As Button
     Friend WithEvents GroupBox13 As GroupBox

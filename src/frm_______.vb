@@ -53,7 +53,7 @@ Public Class frm隔壁部スリット
     ''' above 6 it is cut to 6. For example, 3 slits fill widths in rows 2, 4 and 6 and spacing B in
     ''' rows 3 and 5, then blank rows 7 to 12.
     ''' </summary>
-    Private Sub Set_Grid_SlitNum(ByVal Grid As GARDENIA_GRID, ByVal SlitNum As Integer, ByVal SKKyori As Double, ByVal SlitHaba As Double, ByVal SlitKan As Double)
+    Private Sub Set_Grid_SlitNum(ByVal Grid As AEC_GRID, ByVal SlitNum As Integer, ByVal SKKyori As Double, ByVal SlitHaba As Double, ByVal SlitKan As Double)
         Dim i As Integer
 
         If SlitNum < 1 Then Exit Sub
@@ -87,7 +87,7 @@ Public Class frm隔壁部スリット
 
     End Sub
 
-    Private Sub MakeAndSet_Grid_隔壁部Slit(ByVal Grid As GARDENIA_GRID)
+    Private Sub MakeAndSet_Grid_隔壁部Slit(ByVal Grid As AEC_GRID)
 
         Grid.DefaultCellStyle.Font = New System.Drawing.Font("ＭＳ ゴシック", 11)
 
@@ -96,7 +96,7 @@ Public Class frm隔壁部スリット
 
         '13行にする
         Grid.RowCount = 13
-        Grid.GARDENIA_RowCount = 13
+        Grid.AEC_RowCount = 13
 
         Grid.RowHeadersWidth = 240
         Grid.Columns(0).HeaderText = "隔室部"
@@ -134,7 +134,7 @@ Public Class frm隔壁部スリット
 
         Grid.RowHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
-        Grid.GARDENIA_LineNoFlag = False
+        Grid.AEC_LineNoFlag = False
 
         '桁数設定
         For c As Integer = 0 To Grid.ColumnCount - 1
@@ -161,7 +161,7 @@ Public Class frm隔壁部スリット
 
     End Sub
 
-    Public Sub Get_Grid_Slit(ByVal Grid As GARDENIA_GRID)
+    Public Sub Get_Grid_Slit(ByVal Grid As AEC_GRID)
         Dim i As Integer
         Dim S As Double
 
@@ -189,30 +189,30 @@ Public Class frm隔壁部スリット
     End Sub
 
     Private Sub TxtSlitH_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles TxtSlitH.GotFocus
-        Me.PictureBox9.ImageLocation = BRINERIA_PATH + "\Material\Mスリット幅縦.png"
+        Me.PictureBox9.ImageLocation = BRINERIA_PATH + "/Material/Mスリット幅縦.png"
         Me.PictureBox9.Load()
     End Sub
 
     Private Sub TxtSlitKatan_GotFocus(sender As Object, e As EventArgs) Handles TxtSlitKatan.GotFocus
-        Me.PictureBox9.ImageLocation = BRINERIA_PATH + "\Material\Mスリット下端位置.png"
+        Me.PictureBox9.ImageLocation = BRINERIA_PATH + "/Material/Mスリット下端位置.png"
         Me.PictureBox9.Load()
     End Sub
     Private Sub TxtSlitC_GotFocus(sender As Object, e As EventArgs) Handles TxtSlitC.GotFocus
-        Me.PictureBox9.ImageLocation = BRINERIA_PATH + "\Material\M隔壁スリット幅C.png"
+        Me.PictureBox9.ImageLocation = BRINERIA_PATH + "/Material/M隔壁スリット幅C.png"
         Me.PictureBox9.Load()
     End Sub
 
     Private Sub TxtSlitKyori_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles TxtSlitKyori.GotFocus
-        Me.PictureBox9.ImageLocation = BRINERIA_PATH + "\Material\M隔壁スリット間隔A.png"
+        Me.PictureBox9.ImageLocation = BRINERIA_PATH + "/Material/M隔壁スリット間隔A.png"
         Me.PictureBox9.Load()
     End Sub
     Private Sub TxtSlitB_GotFocus(sender As Object, e As EventArgs) Handles TxtSlitB.GotFocus
-        Me.PictureBox9.ImageLocation = BRINERIA_PATH + "\Material\M隔壁スリット幅横.png"
+        Me.PictureBox9.ImageLocation = BRINERIA_PATH + "/Material/M隔壁スリット幅横.png"
         Me.PictureBox9.Load()
     End Sub
 
     Private Sub TxtSlitKankaku_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles TxtSlitKankaku.GotFocus
-        Me.PictureBox9.ImageLocation = BRINERIA_PATH + "\Material\M隔壁スリット間隔B.png"
+        Me.PictureBox9.ImageLocation = BRINERIA_PATH + "/Material/M隔壁スリット間隔B.png"
         Me.PictureBox9.Load()
     End Sub
 
