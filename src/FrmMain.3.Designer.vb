@@ -15,6 +15,7 @@ Partial Class frmMain
         Me.PictureBox10.Size = New System.Drawing.Size(444, 400)
         Me.PictureBox10.TabIndex = 29
         Me.PictureBox10.TabStop = False
+        Me.PictureBox10.WaitOnLoad = True
         '
         'TabPage6
         '
@@ -201,6 +202,7 @@ Partial Class frmMain
         Me.PictureBox9.Size = New System.Drawing.Size(200, 400)
         Me.PictureBox9.TabIndex = 21
         Me.PictureBox9.TabStop = False
+        Me.PictureBox9.WaitOnLoad = True
         '
         'GroupBox14
         '
@@ -400,6 +402,7 @@ Partial Class frmMain
         Me.PictureBox8.Size = New System.Drawing.Size(400, 410)
         Me.PictureBox8.TabIndex = 20
         Me.PictureBox8.TabStop = False
+        Me.PictureBox8.WaitOnLoad = True
         '
         'GroupBox20
         '
@@ -530,6 +533,7 @@ Partial Class frmMain
         Me.PictureBox7.Size = New System.Drawing.Size(540, 411)
         Me.PictureBox7.TabIndex = 20
         Me.PictureBox7.TabStop = False
+        Me.PictureBox7.WaitOnLoad = True
         '
         'GroupBox1
         '
@@ -626,6 +630,7 @@ Partial Class frmMain
         Me.PictureBox11.Size = New System.Drawing.Size(400, 411)
         Me.PictureBox11.TabIndex = 21
         Me.PictureBox11.TabStop = False
+        Me.PictureBox11.WaitOnLoad = True
         '
         'GroupBox2
         '

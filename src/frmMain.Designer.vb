@@ -1132,6 +1132,7 @@ Partial Class frmMain
         Me.PictureBox5.Size = New System.Drawing.Size(400, 420)
         Me.PictureBox5.TabIndex = 6
         Me.PictureBox5.TabStop = False
+        Me.PictureBox5.WaitOnLoad = True
         '
         'GroupBox10
         '
