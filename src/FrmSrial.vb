@@ -192,21 +192,21 @@ Public Class FrmSrial
 
     End Sub
 
-    Private Sub txtName_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtName_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtName.GotFocus
 
         txtName.SelectionStart = 0
         txtName.SelectionLength = Len(txtName.Text)
 
     End Sub
 
-    Private Sub txtID_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtID_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtID.GotFocus
 
         txtID.SelectionStart = 0
         txtID.SelectionLength = Len(txtID.Text)
 
     End Sub
 
-    Private Sub txtPass_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtPass_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPass.GotFocus
 
         txtPass.SelectionStart = 0
         txtPass.SelectionLength = Len(txtPass.Text)

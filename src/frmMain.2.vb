@@ -124,6 +124,37 @@ Partial Public Class frmMain
 
     End Sub
 
+    ' バージョン情報: プログラム名、バージョン、ライセンスの状態。『ユーザー登録』でFrmSrialを開く
+    Private Sub ﾊﾞｰｼﾞｮﾝToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ﾊﾞｰｼﾞｮﾝToolStripMenuItem.Click
+        Dim frm As New Form
+        Dim LblVer As New Label
+        Dim BtnSrial As New Button
+        Dim BtnOK As New Button
+
+        frm.Text = "バージョン情報"
+        frm.FormBorderStyle = FormBorderStyle.FixedDialog
+        frm.MaximizeBox = False
+        frm.MinimizeBox = False
+        frm.ShowInTaskbar = False
+        frm.StartPosition = FormStartPosition.CenterParent
+        frm.ClientSize = New Size(360, 140)
+        LblVer.SetBounds(20, 20, 320, 70)
+        BtnSrial.SetBounds(20, 100, 120, 26)
+        BtnSrial.Text = "ユーザー登録"
+        BtnSrial.DialogResult = DialogResult.Yes
+        BtnOK.SetBounds(250, 100, 90, 26)
+        BtnOK.Text = "OK"
+        BtnOK.DialogResult = DialogResult.OK
+        frm.AcceptButton = BtnOK
+        frm.Controls.AddRange(New Control() {LblVer, BtnSrial, BtnOK})
+        LblVer.Text = My.Application.Info.Title & vbCrLf & "Ver." & SystemVer & vbCrLf & vbCrLf & _
+                      "ライセンス : " & IIf(SP_MODE = -1, "評価版", "シリアルNo " & Srial_No)
+        If frm.ShowDialog() = DialogResult.Yes Then
+            My.Forms.FrmSrial.ShowDialog()
+        End If
+        frm.Dispose()
+    End Sub
+
     Friend WithEvents 起動時に最新ﾊﾞｰｼﾞｮﾝをチェックVToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents OptMaruNo As System.Windows.Forms.RadioButton
     Friend WithEvents LblY1 As System.Windows.Forms.Label
