@@ -149,8 +149,8 @@ Partial Public Class frmMain
         frm.Controls.AddRange(New Control() {LblVer, BtnSrial, BtnOK})
         LblVer.Text = My.Application.Info.Title & vbCrLf & "Ver." & SystemVer & vbCrLf & vbCrLf & _
                       "ライセンス : " & IIf(SP_MODE = -1, "評価版", "シリアルNo " & Srial_No)
-        If frm.ShowDialog() = DialogResult.Yes Then
-            My.Forms.FrmSrial.ShowDialog()
+        If frm.ShowDialog(Me) = DialogResult.Yes Then
+            My.Forms.FrmSrial.ShowDialog(Me)
         End If
         frm.Dispose()
     End Sub
