@@ -77,9 +77,6 @@ Public Class PrintTests
             Ui.Run(Sub()
                        Dim f = DRALEZA.My.MyProject.Forms.frmMain
                        f.Show()
-                       ' Mono's PictureBox loads ImageLocation asynchronously and throws when the
-                       ' shape picture is set twice at once, as a change of caisson type does.
-                       f.PictureBox7.WaitOnLoad = True
                        Try
                            body(f)
                        Finally
