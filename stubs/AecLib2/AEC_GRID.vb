@@ -113,6 +113,13 @@ Public Class AEC_GRID
         MyBase.OnCellValidating(e)
     End Sub
 
+    ' A click gives the grid the keyboard focus. (Under Mono, once Tab has left the grid from a
+    ' cell being edited, a click on a cell selects it without focusing the grid.)
+    Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+        If Not ContainsFocus Then Focus()
+        MyBase.OnMouseDown(e)
+    End Sub
+
     ' The Delete key clears the selected cells when AEC_KeyCmdDelFlg is set; with AEC_EnterFlg
     ' the Enter key moves to the next column instead of the next row.
     Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
