@@ -276,11 +276,11 @@ Partial Public Class frmMain
         Dim I, J As Integer
         For I = 0 To Grid.ColumnCount - 1
             ' Val turns an empty or non-numeric cell into 0, which leaves that chamber with no
-            ' slits.
+            ' slits (and a blank distance or width 0).
             SlitPar(I).N = Val(Grid.Rows(0).Cells(I).Value)
             For J = 0 To SlitPar(I).N - 1
-                SlitPar(I).Kankaku(J) = Grid.Rows(J * 2 + 1).Cells(I).Value
-                SlitPar(I).B(J) = Grid.Rows(J * 2 + 2).Cells(I).Value
+                SlitPar(I).Kankaku(J) = Val(Grid.Rows(J * 2 + 1).Cells(I).Value)
+                SlitPar(I).B(J) = Val(Grid.Rows(J * 2 + 2).Cells(I).Value)
             Next J
         Next I
         ' BSoutai(J) is the start of slit J, measured from GetKaku(I, 1, 2). Example: base 1.0, A
@@ -327,36 +327,42 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Builds the 任意荷重 grid: one row per load EtcK(0) to EtcK(4), with the columns 使用 (1 or
-    ''' 0), 名称, W, G.X, G.Y and G.Z.
+    ''' Builds the 任意荷重 grid: one row per load EtcK(0) to EtcK(4), with the columns 検討 (○ or
+    ''' －), 名称, 重量, X, Y and Z. Its headings are the panels above it and the row numbers beside
+    ''' it on the form, so the grid shows none of its own and takes its column widths and row
+    ''' height from those panels (as the form is scaled).
     ''' </summary>
     Private Sub Make_Grid_任意荷重(ByVal Grid As AEC_GRID)
         Dim I As Integer
-        Dim Title() As String = {"使用", "名称", "W(kN)", "G.X(m)", "G.Y(m)", "G.Z(m)"}
+        Dim ColP() As Panel = {Pnl_Dmy0800, Panel組合せ名称, Pnl_Dmy0801, Pnl_Dmy0802, Panel3, Panel4}
+        Dim RowH As Integer = Pnl_DmyL0801.Top - Pnl_DmyL0800.Top
         Grid.DefaultCellStyle.Font = New Font("ＭＳ ゴシック", 11)
-        Grid.Set_GridofRowCount_TxtAll(Title.Length)
+        Grid.Set_GridofRowCount_TxtAll(ColP.Length)
         Grid.RowCount = EtcK.Length
         Grid.AEC_RowCount = EtcK.Length
-        Grid.RowHeadersWidth = 60
-        For I = 0 To Title.Length - 1
-            Grid.Columns(I).HeaderText = Title(I)
-            Grid.Columns(I).Width = If(I = 1, 120, 70)
-            If I <> 1 Then Grid.Set_KetaMoji(I, If(I = 0, "#0", "#0.000"), True)
+        Grid.ColumnHeadersVisible = False
+        Grid.RowHeadersVisible = False
+        For I = 0 To ColP.Length - 1
+            ' 隣り合うパネルは枠線１本を共有する
+            Grid.Columns(I).Width = If(I < ColP.Length - 1, ColP(I + 1).Left, ColP(I).Right - 1) - ColP(I).Left
+            If I >= 2 Then Grid.Set_KetaMoji(I, "#0.000", True)
         Next I
+        ' 検討列は入力せず、クリックで[○]⇔[－]を切り替える
+        Grid.Columns(0).ReadOnly = True
+        Grid.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         For I = 0 To Grid.RowCount - 1
-            Grid.Rows(I).HeaderCell.Value = "荷重" & CStr(I + 1)
+            Grid.Rows(I).Height = RowH
         Next I
-        Grid.Width = Grid.RowHeadersWidth + 120 + 70 * 5 + 5
-        Grid.Height = Grid.ColumnHeadersHeight + Grid.Rows(0).Height * Grid.RowCount + 5
+        Grid.ClientSize = New Size(ColP(ColP.Length - 1).Right - 1 - ColP(0).Left, RowH * Grid.RowCount)
         Grid.AEC_LineNoFlag = False
         Grid.StandardTab = True
         Set_Grid_任意荷重(Grid)
     End Sub
 
-    ''' <summary>Shows EtcK in the 任意荷重 grid.</summary>
+    ''' <summary>Shows EtcK in the 任意荷重 grid; a load with Flg = 1 is marked ○.</summary>
     Private Sub Set_Grid_任意荷重(ByVal Grid As AEC_GRID)
         For I As Integer = 0 To Grid.RowCount - 1
-            Grid.Rows(I).Cells(0).Value = Format(EtcK(I).Flg, "0")
+            Grid.Rows(I).Cells(0).Value = IIf(EtcK(I).Flg = 1, "○", "－")
             Grid.Rows(I).Cells(1).Value = EtcK(I).Name
             Grid.Rows(I).Cells(2).Value = Format(EtcK(I).W, "0.000")
             Grid.Rows(I).Cells(3).Value = Format(EtcK(I).G.X, "0.000")
@@ -373,7 +379,7 @@ Partial Public Class frmMain
         Dim Ret As Integer = 0
         For I As Integer = 0 To Grid.RowCount - 1
             Dim K As ETCKajyuPara
-            K.Flg = IIf(Val(Grid.Rows(I).Cells(0).Value & "") = 1, 1, 0)
+            K.Flg = IIf(Grid.Rows(I).Cells(0).Value = "○", 1, 0)
             K.Name = Grid.Rows(I).Cells(1).Value & ""
             K.W = funMarume(Val(Grid.Rows(I).Cells(2).Value & ""), 0.001, 0)
             K.G.X = funMarume(Val(Grid.Rows(I).Cells(3).Value & ""), 0.001, 0)
@@ -388,6 +394,15 @@ Partial Public Class frmMain
         Next I
         Return Ret
     End Function
+
+    ' 検討列：[○]⇔[－]をクリックで切り替えます
+    Private Sub AeC_GRID任意荷重_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles AeC_GRID任意荷重.CellClick
+        If e.ColumnIndex = 0 AndAlso e.RowIndex >= 0 Then
+            With AeC_GRID任意荷重.Rows(e.RowIndex).Cells(0)
+                .Value = IIf(.Value = "○", "－", "○")
+            End With
+        End If
+    End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If MessageBox.Show("一括指定項目をスリット詳細グリッドに反映させます。よろしいですか？", "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
             Set_Grid_SlitNum(AeC_GRIDスリット部, Val(TxtSlitN.Text), Val(TxtSlitKyori.Text), Val(TxtSlitB.Text), Val(TxtSlitKankaku.Text))

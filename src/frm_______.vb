@@ -170,8 +170,8 @@ Public Class frm隔壁部スリット
         ' Kankaku(i) is the gap before slit i. Kankaku(0) is spacing A (row 1) and later entries
         ' are spacing B, the same layout the table is loaded with.
         For i = 0 To SlitPar_K.N - 1
-            SlitPar_K.Kankaku(i) = (Grid.Rows.Item(i * 2 + 1).Cells(0).Value)
-            SlitPar_K.B(i) = (Grid.Rows.Item(i * 2 + 2).Cells(0).Value)
+            SlitPar_K.Kankaku(i) = Val(Grid.Rows.Item(i * 2 + 1).Cells(0).Value)
+            SlitPar_K.B(i) = Val(Grid.Rows.Item(i * 2 + 2).Cells(0).Value)
         Next
 
         S = Atu.Mae
