@@ -1,5 +1,8 @@
 Imports System.Threading
 
+' Ui.Seen, the settings and the default frmMain are shared by all tests: run test classes one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs test bodies on one long-lived STA thread, as the program runs on its one UI thread, so
 ''' that the default instance frmMain is the same form in every test. Modal dialogs that the
