@@ -486,6 +486,47 @@ Partial Public Class frmMain
         PictureBox8.ImageLocation = Nothing
     End Sub
 
+    '寸法(1)
+    Private Sub TxtKH_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtKH.GotFocus
+        ToolStripStatusLabel1.Text = "ケーソン高さ(m)を入力します"
+    End Sub
+    Private Sub Txt3_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Txt3.GotFocus, Txt7.GotFocus
+        ToolStripStatusLabel1.Text = "フーチング幅(m)を入力します"
+    End Sub
+    Private Sub Txt4_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Txt4.GotFocus, Txt8.GotFocus
+        ToolStripStatusLabel1.Text = "フーチング先端高(m)を入力します"
+    End Sub
+    Private Sub Txt5_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Txt5.GotFocus, Txt9.GotFocus
+        ToolStripStatusLabel1.Text = "フーチング付根高(m)を入力します"
+    End Sub
+    Private Sub Txt6_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Txt6.GotFocus, Txt10.GotFocus
+        ToolStripStatusLabel1.Text = "フーチングハンチ(m)を入力します"
+    End Sub
+    Private Sub TxtMae_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtMae.GotFocus
+        ToolStripStatusLabel1.Text = "前壁の厚さ(m)を入力します"
+    End Sub
+    Private Sub TxtKou_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtKou.GotFocus
+        ToolStripStatusLabel1.Text = "後壁の厚さ(m)を入力します"
+    End Sub
+    Private Sub TxtSokuIkei_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSokuIkei.GotFocus
+        ToolStripStatusLabel1.Text = "側壁－異形部の厚さ(m)を入力します"
+    End Sub
+    Private Sub TxtKakuCok_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtKakuCok.GotFocus
+        ToolStripStatusLabel1.Text = "法直隔壁の厚さ(m)を入力します"
+    End Sub
+    Private Sub TxtKakuHei_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtKakuHei.GotFocus
+        ToolStripStatusLabel1.Text = "法平隔壁の厚さ(m)を入力します"
+    End Sub
+    Private Sub TxtHanti_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtHanti.GotFocus
+        ToolStripStatusLabel1.Text = "ハンチ(m)を入力します"
+    End Sub
+    Private Sub TxtTei_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtTei.GotFocus
+        ToolStripStatusLabel1.Text = "底版の厚さ(m)を入力します"
+    End Sub
+    Private Sub TxtMat_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtMat.GotFocus
+        ToolStripStatusLabel1.Text = "摩擦増大マットの厚さ(m)を入力します"
+    End Sub
+
     Private Sub TxtNameUmi_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtNameUmi.GotFocus, TxtNameRiku.GotFocus
         ToolStripStatusLabel1.Text = "名称を設定します"
     End Sub

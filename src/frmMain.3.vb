@@ -397,6 +397,11 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        ' 隔壁部スリット詳細　OK で SlitCom_K と SlitPar_K に設定される
+        My.Forms.frm隔壁部スリット.ShowDialog()
+    End Sub
+
     Private Sub TabControl2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl2.SelectedIndexChanged
         Select Case TabControl2.SelectedIndex
             Case 1 '異形部
@@ -472,7 +477,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub MenuItem_Open_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_Open.Click, ToolStripButton2.Click
+    Private Sub MenuItem_Open_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_Open.Click, ToolStripButton2.Click, MenuItem_RecentFile01.Click, MenuItem_RecentFile02.Click, MenuItem_RecentFile03.Click, MenuItem_RecentFile04.Click, MenuItem_RecentFile05.Click
         'ｽｰﾊﾟｰﾌﾟﾛ
         If SP_MODE <> -1 Then
             If SaveCheck() = vbCancel Then
@@ -481,7 +486,8 @@ Partial Public Class frmMain
         End If
         'ｽｰﾊﾟｰﾌﾟﾛ
 
-        If File_Open(0, "") = 0 Then
+        ' A recent-file item holds its file in its text and opens it without the dialog.
+        If File_Open(IIf(Array.IndexOf(RecentFile, sender) >= 0, 1, 0), sender.Text) = 0 Then
 
             TabControl1.Top = ToolStrip2.Bottom
             TabControl1.Left = 0
@@ -534,6 +540,11 @@ Partial Public Class frmMain
 
         Call File_SaveAs()
 
+    End Sub
+
+    Private Sub MenuItem_End_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem_End.Click
+        ' システムの終了　保存の確認は FormClosing で行う
+        Me.Close()
     End Sub
 
     ''' <summary>

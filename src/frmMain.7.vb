@@ -8,7 +8,7 @@ Partial Public Class frmMain
     Friend WithEvents AeC_GRIDスリット部 As AEC_GRID
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 
     End Sub
 

@@ -1,5 +1,8 @@
 Imports System.Threading
 
+' The one UI thread, Seen and Answer serve one test at a time, so test classes do not run in parallel.
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs test bodies on one long-lived STA thread, as the program runs on its one UI thread, so
 ''' that the default instance frmMain is the same form in every test. Modal dialogs that the
