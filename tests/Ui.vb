@@ -14,16 +14,8 @@ Module Ui
     ''' <summary>The text of every message box or dialog closed during the last Run.</summary>
     Public Seen As New List(Of String)
     Public Answer As Func(Of Form, Boolean)
-    ' xunit runs test classes in parallel: one Run at a time keeps the thread, Seen and Answer its own.
-    Private ReadOnly Gate As New Object
 
     Public Sub Run(body As Action)
-        SyncLock Gate
-            RunOne(body)
-        End SyncLock
-    End Sub
-
-    Private Sub RunOne(body As Action)
         If UiThread Is Nothing Then
             UiThread = New Thread(Sub()
                                       For Each a In Work.GetConsumingEnumerable()
