@@ -26,7 +26,7 @@ Public Class CalcTests
     <Fact>
     Public Sub PlainBoxAgreesWithTheHandCalculation()
         Dim main As String = "", detail As String = ""
-        Started(Sub(f)
+        Ui.Started(Sub(f)
                     TypePlainBox(f)
                     f.ToolStripButton12.PerformClick()          '初期バラスト: CalAntei
                     f.PictureBox初期バラスト.Refresh()              'its paint shows the results
@@ -62,7 +62,7 @@ Public Class CalcTests
         Dim W(4), again(4) As Double, θ As String = ""
         Dim file As String = System.IO.Path.GetTempFileName()
         Try
-            Started(Sub(f)
+            Ui.Started(Sub(f)
                         Dim opts = {f.OptKtype1, f.OptKtype2, f.OptKtype3, f.OptKtype4, f.OptKtype5}
                         For k = 0 To 4
                             opts(k).Checked = True
@@ -104,7 +104,7 @@ Public Class CalcTests
     <Fact>
     Public Sub BallastMovesTheResults()
         Dim r0, r2a, r2b, r3 As Hensu.ResultPara, dflg As Integer, filled As Integer, rFill As Hensu.ResultPara, rNoFill As Hensu.ResultPara
-        Started(Sub(f)
+        Ui.Started(Sub(f)
                     TypePlainBox(f)
                     f.ToolStripButton12.PerformClick()
                     f.PictureBox初期バラスト.Refresh()
@@ -155,7 +155,7 @@ Public Class CalcTests
     <Fact>
     Public Sub FiguresPaintAndZoom()
         Dim drawn As New List(Of String), z(3) As Double
-        Started(Sub(f)
+        Ui.Started(Sub(f)
                     f.OptKtype5.Checked = True
                     TypeTwoByThree(f)
                     f.ToolStripButton8.PerformClick()           '模式図
@@ -202,7 +202,7 @@ Public Class CalcTests
     <Fact>
     Public Sub DimensionPagesFollowTheirInputs()
         Dim texts As New List(Of String)
-        Started(Sub(f)
+        Ui.Started(Sub(f)
                     f.OptKtype5.Checked = True
                     TypeTwoByThree(f)
                     f.ToolStripButton10.PerformClick()          '寸法
@@ -240,26 +240,6 @@ Public Class CalcTests
     End Sub
 
     '---- 入力と起動 ----
-
-    ''' <summary>Starts the program as users do and runs body once its main form is shown.</summary>
-    Shared Sub Started(body As Action(Of DRALEZA.frmMain))
-        Dim err As Exception = Nothing
-        Ui.Run(Sub()
-                   Dim app As New DRALEZA.My.MyApplication()
-                   AddHandler app.Startup, Sub() AddHandler DRALEZA.My.MyProject.Forms.frmMain.Shown,
-                       Sub(sender, e)
-                           Dim f = DirectCast(sender, DRALEZA.frmMain)
-                           Try
-                               body(f)
-                           Catch ex As Exception
-                               err = ex
-                           End Try
-                           f.Close()
-                       End Sub
-                   app.Run(New String() {})
-               End Sub)
-        If err IsNot Nothing Then Throw New Exception(err.Message, err)
-    End Sub
 
     ''' <summary>Calls a handler of the form (Private ones too), as its control would.</summary>
     Shared Sub Handler(f As DRALEZA.frmMain, name As String, ParamArray args As Object())

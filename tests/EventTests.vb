@@ -13,36 +13,13 @@ Public Class EventTests
         CType(events(key), EventHandler)(item, EventArgs.Empty)
     End Sub
 
-    ''' <summary>Starts the program as users do and runs work once its main window is up, then closes it.</summary>
-    Private Shared Sub WithProgram(work As Action(Of DRALEZA.frmMain))
-        Dim err As Exception = Nothing
-        Ui.Run(Sub()
-                   Dim t As New System.Windows.Forms.Timer With {.Interval = 300}
-                   AddHandler t.Tick, Sub()
-                                          Dim f = DRALEZA.My.MyProject.Forms.frmMain
-                                          ' Load waits in its 評価版 box until that is answered, and fills RecentFile after it.
-                                          If Not f.Visible OrElse RecentFile Is Nothing OrElse RecentFile(0) IsNot f.MenuItem_RecentFile01 Then Return
-                                          t.Stop()
-                                          Try
-                                              work(f)
-                                          Catch ex As Exception
-                                              err = ex
-                                          End Try
-                                          If Not f.IsDisposed Then f.Close()
-                                      End Sub
-                   t.Start()
-                   Call New DRALEZA.My.MyApplication().Run(New String() {})
-               End Sub)
-        If err IsNot Nothing Then Throw New Exception(err.ToString())
-    End Sub
-
     <Fact>
     Public Sub RecentFileEntryOpensItsFile()
         Dim file = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "EventTests.kfa")
         Dim saved = GetAllSettings("DRALEZA", ThisKey)
         Dim shownKH = "", title = "", openedKH = 0.0, dataPath = BRINERIA_DATA_PATH, dataFile = BRINERIA_FILE, kh = KTakasa
         Try
-            WithProgram(Sub(f)
+            Ui.Started(Sub(f)
                             ' The file is written by the save code that evaluation mode keeps behind its check.
                             f.TxtKH.Text = "12.345"
                             f.GetValue(0)
@@ -84,7 +61,7 @@ Public Class EventTests
                         s.Button2.PerformClick()
                         Return True
                     End Function
-        WithProgram(Sub(f)
+        Ui.Started(Sub(f)
                         Raise(f.Button2)
                         n = SlitPar_K.N : h = SlitCom_K.H : b1 = SlitPar_K.B(1) : start1 = SlitPar_K.BSoutai(1) - Atu.Mae
                         SlitCom_K.ini() : SlitPar_K.ini()
@@ -98,7 +75,7 @@ Public Class EventTests
     <Fact>
     Public Sub GotFocusNamesTheFieldInTheStatusBar()
         Dim mae = "", riku = ""
-        WithProgram(Sub(f)
+        Ui.Started(Sub(f)
                         Raise(f.TxtMae, "OnGotFocus")
                         mae = f.ToolStripStatusLabel1.Text
                         Raise(f.Txt8, "OnGotFocus")
@@ -111,7 +88,7 @@ Public Class EventTests
     <Fact>
     Public Sub SystemEndClosesTheMainWindow()
         Dim stillOpen = True
-        WithProgram(Sub(f)
+        Ui.Started(Sub(f)
                         f.MenuItem_End.PerformClick()
                         stillOpen = Not f.IsDisposed AndAlso f.Visible
                     End Sub)

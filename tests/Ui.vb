@@ -46,6 +46,26 @@ Module Ui
         If err IsNot Nothing Then Throw New Exception(err.Message, err)
     End Sub
 
+    ''' <summary>Starts the program as users do and runs body once its main form is shown.</summary>
+    Public Sub Started(body As Action(Of DRALEZA.frmMain))
+        Dim err As Exception = Nothing
+        Ui.Run(Sub()
+                   Dim app As New DRALEZA.My.MyApplication()
+                   AddHandler app.Startup, Sub() AddHandler DRALEZA.My.MyProject.Forms.frmMain.Shown,
+                       Sub(sender, e)
+                           Dim f = DirectCast(sender, DRALEZA.frmMain)
+                           Try
+                               body(f)
+                           Catch ex As Exception
+                               err = ex
+                           End Try
+                           If Not f.IsDisposed Then f.Close()
+                       End Sub
+                   app.Run(New String() {})
+               End Sub)
+        If err IsNot Nothing Then Throw New Exception(err.Message, err)
+    End Sub
+
     Private Sub CloseDialogs(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.Modal Then
