@@ -24,14 +24,15 @@ Module IO
         Dim HistCnt As Integer
         Dim HistData As Object
 
-        ' Runs only when slot 1 holds a non-empty path; an empty string counts as missing. Column
-        ' 1 of each GetAllSettings row is the stored path, and row 0 goes to menu item 1. This
+        ' Runs only when slot 1 holds a non-empty path; an empty string counts as missing.
+        ' GetAllSettings gives the number of entries, and entry RecentFileN goes to menu item N,
+        ' read by its name because the rows need not come in key order (Mono's registry). This
         ' module writes no key beyond RecentFile4.
         If GetSetting("DRALEZA", ThisKey, "RecentFile1", "") <> Nothing Then
             HistData = GetAllSettings("DRALEZA", ThisKey)
 
             For HistCnt = 0 To UBound(HistData)
-                RecentFile(HistCnt + 1).Text = HistData(HistCnt, 1)
+                RecentFile(HistCnt + 1).Text = GetSetting("DRALEZA", ThisKey, "RecentFile" & HistCnt + 1, "")
                 RecentFile(HistCnt + 1).Visible = True
             Next
         End If
@@ -1102,11 +1103,11 @@ Module IO
             Exit Sub
         End If
 
-        ' Scans back for the last backslash, and the path keeps it, so BRINERIA_DATA_PATH & BRINERIA_FILE
+        ' Scans back for the last backslash or slash, and the path keeps it, so BRINERIA_DATA_PATH & BRINERIA_FILE
         ' rebuilds the full name. For example, "C:\data\a.kfa" gives "C:\data\" and "a.kfa". With
-        ' no backslash the loop ends at 0, so the path is empty and the name is the whole string.
+        ' no separator the loop ends at 0, so the path is empty and the name is the whole string.
         For i = Len(Moji) To 1 Step -1
-            If Mid(Moji, i, 1) = "\" Then
+            If Mid(Moji, i, 1) = "\" Or Mid(Moji, i, 1) = "/" Then
                 Exit For
             End If
         Next i
@@ -1114,6 +1115,23 @@ Module IO
         FPath = Mid(Moji, 1, i)
         FName = Mid(Moji, i + 1)
 
+    End Sub
+
+    '=========================================================================
+    '　機能：ファイルを開く（FileOpen の代わり）
+    '
+    '　備考：Mono の実行時ライブラリは Input で開いたファイルを UTF-8 として読むが、Windows では
+    '　　　　システムのコード（Shift-JIS、FileWrite_Stream が書くコード）として読む。Mono では
+    '　　　　Shift-JIS を UTF-8 に直した写しを開く（写しは開いた後に消す。開いたままで読める）。
+    '=========================================================================
+    Public Sub FileOpen(ByVal FileNumber As Integer, ByVal FileName As String, ByVal Mode As OpenMode, Optional ByVal Access As OpenAccess = OpenAccess.Default, Optional ByVal Share As OpenShare = OpenShare.Default, Optional ByVal RecordLength As Integer = -1)
+        Dim Copy As String = ""
+        If Mode = OpenMode.Input AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then
+            Copy = Path.GetTempFileName()
+            File.WriteAllText(Copy, File.ReadAllText(FileName, System.Text.Encoding.GetEncoding("Shift-JIS")))
+        End If
+        FileSystem.FileOpen(FileNumber, If(Copy = "", FileName, Copy), Mode, Access, Share, RecordLength)
+        If Copy <> "" Then File.Delete(Copy)
     End Sub
 
 End Module
