@@ -810,6 +810,7 @@ Module Hensu
         UFu.Copy(RFu)
         Atu.ini()
         Tan.ini()
+        Keisya.ini()
 
 
         ' Resized to 9 entries (0 to 8) and cleared.
