@@ -530,6 +530,7 @@ Partial Class frmMain
         Me.PictureBox7.Size = New System.Drawing.Size(540, 411)
         Me.PictureBox7.TabIndex = 20
         Me.PictureBox7.TabStop = False
+        Me.PictureBox7.WaitOnLoad = True
         '
         'GroupBox1
         '
