@@ -1,5 +1,8 @@
 Imports System.Threading
 
+' Ui.Seen and Ui.Answer are shared by every test and read after Run returns: tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs test bodies on one long-lived STA thread, as the program runs on its one UI thread, so
 ''' that the default instance frmMain is the same form in every test. Modal dialogs that the
