@@ -239,6 +239,30 @@ Partial Public Class frmMain
         PictureBox調整バラスト.Invalidate()
     End Sub
 
+    '調整バラスト　自動計算
+    Private Sub BtnAutoSB_Click(sender As System.Object, e As System.EventArgs) Handles BtnAutoSB.Click
+
+        ' CalAntei reads the pitch back from the field on every pass, so the floored value is shown
+        ' there too and the loops always end.
+        CalPitch = funMarume(Val(TxtCalPitch.Text), 0.001, 0)
+        If CalPitch < 0.001 Then
+            CalPitch = 0.001
+        End If
+        TxtCalPitch.Text = Format(CalPitch, "0.000")
+
+        CalAntei(-1)
+        B_AllIncrement(Result(3).GMFlg)
+        Select Case Result(3).GCFlg
+            Case -1, -2
+                B_XIncrement(Result(3).GCFlg)
+            Case -3, -4
+                B_YIncrement(Result(3).GCFlg)
+        End Select
+        DataFlg = 1
+
+        PictureBox調整バラスト.Invalidate()
+    End Sub
+
     '調整バラストクリア
     Private Sub Button29_Click(sender As System.Object, e As System.EventArgs) Handles Button29.Click
         Dim Flg As MsgBoxStyle

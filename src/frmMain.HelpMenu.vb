@@ -56,7 +56,12 @@ Partial Public Class frmMain
         End If
 
         Try
-            Process.Start(strPath)
+            ' Unix には関連付けが無いので、デスクトップの xdg-open に渡す
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Process.Start("xdg-open", """" & strPath & """")
+            Else
+                Process.Start(strPath)
+            End If
         Catch ex As Exception
             MsgBox("「" & strPath & "」を開けません。" & vbCrLf & ex.Message, vbExclamation, "ヘルプ")
         End Try

@@ -149,6 +149,43 @@ Public Class CalcTests
     End Sub
 
     ''' <summary>
+    ''' 自動計算 on the plain box made 12 m high (GM OUT without ballast) raises its 調整バラスト by
+    ''' the バラスト計算ピッチ (0.1 m) until GM is OK. The weight grows by 18 kN/m3 times the ballast:
+    ''' the cell 19·9 less the vertical haunches 4·0.02 over the height h, less the floor and joint
+    ''' haunches 1.088 + 0.0107 (as in the hand calculation above).
+    ''' </summary>
+    <Fact>
+    Public Sub AutoBallastRaisesTheAdjustmentUntilGMIsOK()
+        Dim r0, r3, rLess As Hensu.ResultPara, h As Double, shown As String = ""
+        Ui.Started(Sub(f)
+                    TypePlainBox(f)
+                    f.TxtKH.Text = "12.000"
+                    f.TxtCalPitch.Text = "0.100"
+                    f.ToolStripButton11.PerformClick()
+                    f.PictureBox調整バラスト.Refresh()
+                    r0 = Hensu.Result(3)
+                    ' 自動計算 is disabled in evaluation mode: its handler is called.
+                    Handler(f, "BtnAutoSB_Click")
+                    r3 = Hensu.Result(3)
+                    h = Hensu.SB.BalAtu(0, 0)
+                    f.PictureBox調整バラスト.Refresh()
+                    shown = f.LblGMR1.Text & " " & f.LblGMR2.Text
+                    ' one step less leaves GM OUT
+                    f.Button27.PerformClick()                   '全選択
+                    f.cmbSBPitch.Text = "0.100"
+                    Handler(f, "BtnMinusSB_Click")
+                    rLess = Hensu.Result(3)
+                End Sub)
+        Assert.Equal(-1, r0.GMFlg)
+        Assert.Equal(1, r3.GMFlg)
+        Assert.True(h > 0.2, "h = " & h)
+        Assert.Equal(0.0, Math.IEEERemainder(h, 0.1), 6)
+        Assert.Equal(18 * (170.92 * h - 1.0987), r3.W - r0.W, 0)
+        Assert.Equal("OK OK", shown)
+        Assert.Equal(-1, rLess.GMFlg)
+    End Sub
+
+    ''' <summary>
     ''' Every figure paints into a bitmap, and 拡大, 縮小 (each with a mouse rectangle) and 全表示
     ''' change the scale of the plan.
     ''' </summary>

@@ -107,23 +107,29 @@ Public Class HelpTests
     End Sub
 
     <Fact>
-    Public Sub DocumentItemsOpenWhatTheirSettingNames()
+    Public Sub DocumentItemsHandWhatTheirSettingNamesToXdgOpen()
         Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "help" & Guid.NewGuid().ToString("N"))).FullName
         Dim rec = Path.Combine(dir, "opened.txt")
-        Dim settings As New Dictionary(Of String, String)
-        For Each k In {"Manual", "FAQ", "LicensePage", "UpdateHistory"}
-            ' an executable script standing for the document: it records that it was opened
-            settings(k) = Path.Combine(dir, k & ".sh")
-            File.WriteAllText(settings(k), "#!/bin/sh" & vbLf & "echo " & k & " >> '" & rec & "'" & vbLf)
-            Process.Start("chmod", "+x " & settings(k)).WaitForExit()
-        Next
-        StartAnd(settings, Sub(f)
-                               f.操作説明MToolStripMenuItem.PerformClick()
-                               f.ToolStripButton7.PerformClick()
-                               f.よくあるご質問FAQToolStripMenuItem.PerformClick()
-                               f.ライセンス認証ユーザーページToolStripMenuItem.PerformClick()
-                               f.更新履歴の確認RToolStripMenuItem.PerformClick()
-                           End Sub)
+        ' an xdg-open of the test's own, first on PATH: it records the one argument it was handed
+        File.WriteAllText(Path.Combine(dir, "xdg-open"), "#!/bin/sh" & vbLf & "[ $# = 1 ] && printf '%s\n' ""$1"" >> '" & rec & "'" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(dir, "xdg-open")).WaitForExit()
+        Dim settings As New Dictionary(Of String, String) From {
+            {"Manual", Path.Combine(dir, "操作 説明.pdf")}, {"FAQ", Path.Combine(dir, "faq.html")},
+            {"LicensePage", "https://localhost/license?user=1#top"}, {"UpdateHistory", "https://localhost/history"}}
+        File.WriteAllText(settings("Manual"), "") : File.WriteAllText(settings("FAQ"), "")
+        Dim oldPath = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", dir & ":" & oldPath)
+        Try
+            StartAnd(settings, Sub(f)
+                                   f.操作説明MToolStripMenuItem.PerformClick()
+                                   f.ToolStripButton7.PerformClick()
+                                   f.よくあるご質問FAQToolStripMenuItem.PerformClick()
+                                   f.ライセンス認証ユーザーページToolStripMenuItem.PerformClick()
+                                   f.更新履歴の確認RToolStripMenuItem.PerformClick()
+                               End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+        End Try
         Dim lines As String() = {}
         Dim until = Now.AddSeconds(20)
         Do While lines.Length < 5 AndAlso Now < until
@@ -131,16 +137,25 @@ Public Class HelpTests
             If File.Exists(rec) Then lines = File.ReadAllLines(rec)
         Loop
         Directory.Delete(dir, True)
-        Assert.Equal({"FAQ", "LicensePage", "Manual", "Manual", "UpdateHistory"}, lines.OrderBy(Function(l) l, StringComparer.Ordinal).ToArray())
+        Dim expected = {settings("Manual"), settings("Manual"), settings("FAQ"), settings("LicensePage"), settings("UpdateHistory")}
+        Assert.Equal(expected.OrderBy(Function(l) l, StringComparer.Ordinal), lines.OrderBy(Function(l) l, StringComparer.Ordinal))
     End Sub
 
     <Fact>
-    Public Sub DocumentItemsTellWhenNotSetOrNotThere()
-        ' no settings: the manual is looked for in the program's folder (not there), the web pages are not set
-        StartAnd(New Dictionary(Of String, String), Sub(f)
-                                                        f.操作説明MToolStripMenuItem.PerformClick()
-                                                        f.よくあるご質問FAQToolStripMenuItem.PerformClick()
-                                                    End Sub)
+    Public Sub DocumentItemsTellWhenNotSetOrNoOpener()
+        ' the FAQ is not set; the manual (its default) finds no xdg-open on an empty PATH
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "help" & Guid.NewGuid().ToString("N"))).FullName
+        Dim oldPath = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", dir)
+        Try
+            StartAnd(New Dictionary(Of String, String), Sub(f)
+                                                            f.操作説明MToolStripMenuItem.PerformClick()
+                                                            f.よくあるご質問FAQToolStripMenuItem.PerformClick()
+                                                        End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+            Directory.Delete(dir)
+        End Try
         ' each tells so in a message box of its own (Mono draws the text, so only the title is seen)
         Assert.Equal(2, Dialogs.Where(Function(t) t.StartsWith("ヘルプ:")).Count())
     End Sub
