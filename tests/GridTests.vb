@@ -4,27 +4,6 @@ Imports System.Reflection
 ''' The input grids (AEC_GRID): frmMain's 任意荷重 grid and スリット部 grid, and frm隔壁部スリット's grid.
 ''' </summary>
 Public Class GridTests
-    ' Runs body on the shown main form with the program's folders set as its start-up sets them;
-    ' afterwards the data are new and unchanged again, the form is closed and the folders restored.
-    Private Shared Sub InMain(body As Action(Of frmMain))
-        Dim oldPath = BRINERIA_PATH, oldData = BRINERIA_DATA_PATH
-        BRINERIA_PATH = GetAppPath() : BRINERIA_DATA_PATH = BRINERIA_PATH & "\DATA"
-        Try
-            Ui.Run(Sub()
-                       Dim f = DRALEZA.My.MyProject.Forms.frmMain
-                       f.Show()
-                       Try
-                           body(f)
-                       Finally
-                           Syokika() : f.SetValue() : DataFlg = 0
-                           f.Close()
-                       End Try
-                   End Sub)
-        Finally
-            BRINERIA_PATH = oldPath : BRINERIA_DATA_PATH = oldData
-        End Try
-    End Sub
-
     ' Types text into a cell as the user does: into the cell's editing box, then ends the edit.
     Private Shared Sub TypeIn(g As DataGridView, col As Integer, row As Integer, text As String)
         g.CurrentCell = g(col, row)
@@ -53,7 +32,7 @@ Public Class GridTests
 
     <Fact>
     Public Sub TypedLoadReachesEtcKAndTheWeight()
-        InMain(Sub(f)
+        Ui.Started(Sub(f)
                    Dim g = f.AeC_GRID任意荷重
                    f.TabControl1.SelectedTab = f.TabPage13
                    f.CalAntei(-1)
@@ -81,7 +60,7 @@ Public Class GridTests
     <Fact>
     Public Sub SavedLoadIsShownWhenTheFileIsRead()
         Dim path As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "grid_load_test.kfa")
-        InMain(Sub(f)
+        Ui.Started(Sub(f)
                    Dim g = f.AeC_GRID任意荷重
                    f.TabControl1.SelectedTab = f.TabPage13
                    TypeIn(g, 1, 4, "crane")
@@ -106,7 +85,7 @@ Public Class GridTests
     ' was; GetValue(0) then stores it.
     <Fact>
     Public Sub CheckReportsATypedLoadAndStoreKeepsIt()
-        InMain(Sub(f)
+        Ui.Started(Sub(f)
                    Dim g = f.AeC_GRID任意荷重
                    f.TabControl1.SelectedTab = f.TabPage13
                    Assert.Equal(0, f.GetValue(1))
@@ -121,7 +100,7 @@ Public Class GridTests
 
     <Fact>
     Public Sub SlitCountThroughGridButtonReachesSlitPar()
-        InMain(Sub(f)
+        Ui.Started(Sub(f)
                    OpenSlitPage(f)
                    f.TxtSlitN.Text = "3"
                    f.TxtSlitKyori.Text = "0.5"
@@ -142,7 +121,7 @@ Public Class GridTests
     ' A count raised in the grid itself makes Get_Grid_Slit read the rows the button left blank.
     <Fact>
     Public Sub SlitCountRaisedInGridReadsBlankCellsAsZero()
-        InMain(Sub(f)
+        Ui.Started(Sub(f)
                    OpenSlitPage(f)
                    f.TxtSlitN.Text = "1"
                    f.TxtSlitKyori.Text = "0.5"
@@ -157,7 +136,7 @@ Public Class GridTests
 
     <Fact>
     Public Sub KakuhekiGridButtonFillsSlitParK()
-        InMain(Sub(f)
+        Ui.Started(Sub(f)
                    Dim k As New frm隔壁部スリット
                    Try
                        Atu.Mae = 1.0

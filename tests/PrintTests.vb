@@ -66,23 +66,15 @@ Public Class PrintTests
         f.GetType().GetMethod("MenuItem_Print_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.MenuItem_Print, EventArgs.Empty})
     End Sub
 
-    ' Runs body on the shown main form with the program's folders (as its start-up sets them), then
-    ' removes what printing wrote and restores the folders, the file name and the working directory.
+    ' Starts the program and runs body on its shown main form, then removes what printing wrote and
+    ' restores the folders, the file name and the working directory.
     Private Shared Sub InPrintFolder(body As Action(Of frmMain))
         Dim oldPath = BRINERIA_PATH, oldData = BRINERIA_DATA_PATH, oldFile = BRINERIA_FILE, oldDir = Directory.GetCurrentDirectory()
         BRINERIA_PATH = GetAppPath() : BRINERIA_DATA_PATH = BRINERIA_PATH & "\DATA" : BRINERIA_FILE = "印刷試験.kfa"
         Dim dataDir = BRINERIA_PATH & "/DATA", hadData = Directory.Exists(dataDir)
         Dim before = Written.SelectMany(Function(w) Directory.GetFiles(BRINERIA_PATH, w)).ToList()
         Try
-            Ui.Run(Sub()
-                       Dim f = DRALEZA.My.MyProject.Forms.frmMain
-                       f.Show()
-                       Try
-                           body(f)
-                       Finally
-                           f.Close()
-                       End Try
-                   End Sub)
+            Ui.Started(body)
         Finally
             For Each p In Written.SelectMany(Function(w) Directory.GetFiles(BRINERIA_PATH, w)).Except(before).ToList()
                 File.Delete(p)
