@@ -488,8 +488,8 @@ Partial Module BRINERIACal
                                 CPw = SPx
                             End If
                             If DPe.X > EPx.X And Math.Abs(DPe.X - EPx.X) < wSunpo Then
-                                KtdN = 0
-                                KtaN = 1
+                                KtdN = 1
+                                KtaN = 0
                                 CPe = EPx
                             End If
                         End If
@@ -837,15 +837,16 @@ Partial Module BRINERIACal
                                     End If
                                 ElseIf GetSunpoValue(EPx.X, EPx.Y, DPe.X, DPe.Y) < wSunpo And GetSunpoValue(EPy.X, EPy.Y, CPe.X, CPe.Y) < wSunpo Then
                                     WWP(0) = SPx
-                                    WWP(1) = SPy
-                                    WWP(2) = EPy
-                                    WZo = 5   'フラグメント
+                                    WWP(1) = EPx
+                                    WWP(2) = SPy
+                                    WWP(3) = EPy
+                                    WZo = 0   'フラグメント
                                     If MenCheck(WZo, WWP) = 0 Then
-                                        For i = 0 To 2 Step 1
+                                        For i = 0 To 3 Step 1
                                             WP(WKP) = WWP(i)
                                             WKP = WKP + 1
                                         Next i
-                                        MenTuika(3, WWP)
+                                        MenTuika(4, WWP)
                                         Men(MenN).Type = 1 'Ａ、A'室面
                                         Men(MenN).Zo = WZo
                                         SetMenLNN(MenN)
