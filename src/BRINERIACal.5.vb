@@ -52,7 +52,7 @@ Partial Module BRINERIACal
         KASw = 1
         Dim FgStr As String
         FgStr = ","
-        If Value > -9999999 And Value < -9999999 Then
+        If Value < -9999998.9999 Then
             sMoji = Moji
         Else
             ' Value is shown as a whole number with comma grouping after Moji.
@@ -113,7 +113,6 @@ Partial Module BRINERIACal
                 funCal_vrt(YKsE.X, YKsE.Y, YKsH.X, YKsH.Y, Mye13K * YKe, Sys.X, Sys.Y) '寸法
                 funCal_vrt(YKsH.X, YKsH.Y, YKsE.X, YKsE.Y, Mye13K * -YKe, Sye.X, Sye.Y) '寸法
             End If
-            funCal_hrz(AX, AY, BX, BY, Bar, Ure.X, Ure.Y) '寸法開始
             
             ' DSw picks alternative start points for the extension lines: 1 for the UE side, 2 for
             ' the SH side, 3 for both. UEsD is set only when DSw > 0, and it is read only for DSw
@@ -146,7 +145,8 @@ Partial Module BRINERIACal
                 funCal_vrt(SHsE.X, SHsE.Y, SHsH.X, SHsH.Y, Mye13K * -YKe, Mas.X, Mas.Y) '寸法
                 funCal_vrt(SHsH.X, SHsH.Y, SHsE.X, SHsE.Y, Mye13K * YKe, Mae.X, Mae.Y) '寸法
             End If
-            funCal_hrz(BX, BY, AX, AY, Bar, Cry.X, Cry.Y) '開始
+            funCal_hrz(Mys.X, Mys.Y, Urs.X, Urs.Y, Bar, Ure.X, Ure.Y) '寸法開始
+            funCal_hrz(Urs.X, Urs.Y, Mys.X, Mys.Y, Bar, Cry.X, Cry.Y) '開始
 
             If DSw > 0 Then
                 funCal_vrt(AXD, AYD, BXD, BYD, Mye13K * -M, SHsD.X, SHsD.Y)
@@ -304,6 +304,8 @@ Partial Module BRINERIACal
                 e.Graphics.RotateTransform(-θ)
                 e.Graphics.TranslateTransform(-SunpoStr.X, -SunpoStr.Y)
             End If
+            sf.Dispose()
+            myFont.Dispose()
             p1.Dispose()
             myBrush.Dispose()
         End With
@@ -401,6 +403,7 @@ Partial Module BRINERIACal
                 e.Graphics.DrawLine(p1, CInt(BX), CInt(BY), CInt(Yaline.X), CInt(Yaline.Y))
                 e.Graphics.DrawLine(p1, CInt(BX), CInt(BY), CInt(W2s.X), CInt(W2s.Y))
             End If
+            myFont.Dispose()
             p1.Dispose()
             myBrush.Dispose()
         End With
@@ -520,9 +523,10 @@ Partial Module BRINERIACal
     ''' outside IA..IB extrapolates. For example, PA 10, PB 20, IA 0, IB 4, IC 1 gives 12.5.
     ''' </summary>
     Public Function HireiHaibun(ByVal PA As Double, ByVal PB As Double, ByVal IA As Double, ByVal IB As Double, ByVal IC As Double) As Double
-        ' Equal IA and IB would divide by zero, so PA is returned instead.
+        ' Equal IA and IB would divide by zero, so PA is returned when PB equals it, and an error
+        ' is shown otherwise.
         If Math.Abs(IB - IA) < 0.0000001 Then
-            If Math.Abs(PB - PB) < 0.0000001 Then
+            If Math.Abs(PB - PA) < 0.0000001 Then
                 HireiHaibun = PA
             Else
                 Call MsgBox("Function HireiHaibunでオーバーフローが発生しました", MsgBoxStyle.Critical, "エラー")
