@@ -411,6 +411,11 @@ Skip1:
 					ElseIf GCFlg_ = -3 Then
 						If GetBalLimit(0, J, 1, 1) < 0.001 Then Exit Do '範囲外の場合、終了
 						SB.Bal2atu(J) += CalPitch 	'増分
+					Else
+						If GetBalLimit(0, J, 1) < 0.001 Then Exit Do '範囲外の場合、終了
+						SB.BalAtu(0, J) += CalPitch 	'増分
+						If GetBalLimit(0, J, 1, 1) < 0.001 Then Exit Do '範囲外の場合、終了
+						SB.Bal2atu(J) += CalPitch 	'増分
 					End If
 				Next
 			End If
@@ -451,6 +456,13 @@ Skip1:
 					SB.BalAtu(0, RNum1 - 1) += CalPitch 	'増分
 					If GetBalLimit(0, RNum1 - 1, 1, 1) < 0.001 Then Exit Do '範囲外の場合、終了
 					SB.Bal2atu(RNum1 - 1) += CalPitch 	'増分
+				Else
+					For J As Integer = 0 To RNum1 - 1
+						If GetBalLimit(0, J, 1) < 0.001 Then Exit Do '範囲外の場合、終了
+						SB.BalAtu(0, J) += CalPitch 	'増分
+						If GetBalLimit(0, J, 1, 1) < 0.001 Then Exit Do '範囲外の場合、終了
+						SB.Bal2atu(J) += CalPitch 	'増分
+					Next
 				End If
 			End If
 
