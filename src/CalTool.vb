@@ -434,19 +434,19 @@ Proc_Exit:
             ' Edges are tried in the fixed order left, top, right, bottom. x(i) is also written on
             ' a failed test, but i does not advance, so the next test overwrites it.
             If funCal_ktn(sx, sy, ex, ey, xmin, ymin, xmin, ymax, x(i), y(i)) = 0 Then
-                i = i + 1
+                i = funCal_lsoto_cnt(x, y, i)
             End If
 
             If funCal_ktn(sx, sy, ex, ey, xmin, ymax, xmax, ymax, x(i), y(i)) = 0 Then
-                i = i + 1
+                i = funCal_lsoto_cnt(x, y, i)
             End If
 
             If funCal_ktn(sx, sy, ex, ey, xmax, ymax, xmax, ymin, x(i), y(i)) = 0 Then
-                i = i + 1
+                i = funCal_lsoto_cnt(x, y, i)
             End If
 
             If funCal_ktn(sx, sy, ex, ey, xmax, ymin, xmin, ymin, x(i), y(i)) = 0 Then
-                i = i + 1
+                i = funCal_lsoto_cnt(x, y, i)
             End If
 
             ' No crossing means the segment lies outside; it returns 1 with the endpoints
@@ -457,13 +457,17 @@ Proc_Exit:
             End If
 
             ' x(0) comes from the earlier edge in the order above, so start and end can swap. A
-            ' crossing at a corner is counted by both edges; an i above 2 matches no branch and
-            ' leaves the endpoints unchanged.
+            ' crossing at a corner is reported by both edges but counted only once.
             If i = 2 Then
                 sx = x(0)
                 ex = x(1)
                 sy = y(0)
                 ey = y(1)
+            ElseIf i = 1 And st = 1 And ed = 1 Then
+                sx = x(0)
+                sy = y(0)
+                ex = x(0)
+                ey = y(0)
             ElseIf i = 1 And st = 1 Then
                 sx = x(0)
                 sy = y(0)
@@ -481,6 +485,18 @@ Proc_Exit:
         funCal_lsoto = retcd
     End Function
 
+    Private Function funCal_lsoto_cnt(ByVal x() As Double, ByVal y() As Double, ByVal i As Integer) As Integer
+        Dim j As Integer
+        Dim tol As Double
+        For j = 0 To i - 1
+            tol = 0.000000001 * Math.Max(1.0#, Math.Abs(x(j)) + Math.Abs(y(j)))
+            If Math.Abs(x(j) - x(i)) <= tol And Math.Abs(y(j) - y(i)) <= tol Then
+                Return i
+            End If
+        Next
+        Return i + 1
+    End Function
+
     '******************************************************************************
     '作業ログ用日時フォーマット関数
     '
@@ -494,16 +510,18 @@ Proc_Exit:
         Dim i As Integer
         Dim CC As String
         Dim KStr(5) As String
+        Dim dt As Date
 
+        dt = Now
         ' Val drops leading zeros, so "07" becomes 7 before the padding below.
-        KStr(0) = Val(Format(Now, "yy"))
-        KStr(1) = Val(Format(Now, "MM"))
-        KStr(2) = Val(Format(Now, "dd"))
+        KStr(0) = Val(Format(dt, "yy"))
+        KStr(1) = Val(Format(dt, "MM"))
+        KStr(2) = Val(Format(dt, "dd"))
         ' Val stops at the first colon, giving the hour; Mid from 4 and from 7 start at the
         ' minutes and the seconds.
-        KStr(3) = Val(Format(Now, "HH:mm:ss"))
-        KStr(4) = Val(Mid(Format(Now, "HH:mm:ss"), 4))
-        KStr(5) = Val(Mid(Format(Now, "HH:mm:ss"), 7))
+        KStr(3) = Val(Format(dt, "HH:mm:ss"))
+        KStr(4) = Val(Mid(Format(dt, "HH:mm:ss"), 4))
+        KStr(5) = Val(Mid(Format(dt, "HH:mm:ss"), 7))
 
         CC = ""
         i = 0
