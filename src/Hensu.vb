@@ -7,9 +7,9 @@ Imports System.Runtime.InteropServices
 ''' </summary>
 Module Hensu
 
-    Declare Function GetExitCodeProcess Lib "kernel32" (ByVal hProcess As Long, ByVal lpExitCode As Long) As Long
+    Declare Function GetExitCodeProcess Lib "kernel32" (ByVal hProcess As Integer, ByRef lpExitCode As Integer) As Integer
 
-    Declare Function OpenProcess Lib "kernel32" (ByVal dwDesiredAccess As Long, ByVal bInheritHandle As Long, ByVal dwProcessId As Long) As Long
+    Declare Function OpenProcess Lib "kernel32" (ByVal dwDesiredAccess As Integer, ByVal bInheritHandle As Integer, ByVal dwProcessId As Integer) As Integer
 
     Declare Function GetDesktopWindow Lib "user32" () As Integer
 
@@ -136,6 +136,7 @@ Module Hensu
             Dim h1 As Double = KP1.X - VDashHanti
             Dim h2 As Double = KTakasa
             KP2.X = HireiHaibun(h1, h2, AY, BY, CY)
+            Return KP2.X
         End Function
     End Structure
 
