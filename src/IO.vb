@@ -70,13 +70,12 @@ Module IO
             OFileName = FileName
         End If
 
-        ' The path and name globals are split off before reading, so they already name the chosen
-        ' file even when FileRead then fails.
-        GetFilePath(OFileName, BRINERIA_DATA_PATH, BRINERIA_FILE)
-
+        ' The path and name globals are split off only after a successful read, so a failed read
+        ' leaves them naming the previous file.
         If FileRead(OFileName) <> 0 Then
             File_Open = 1
         Else
+            GetFilePath(OFileName, BRINERIA_DATA_PATH, BRINERIA_FILE)
             UpdateFileMenu(OFileName)
 
             '設定値を画面に表示　　クリンナップ
@@ -145,14 +144,18 @@ Module IO
     '　備考：
     '=========================================================================
     Function File_Save() As Integer
-        ' An untitled project is handed to File_SaveAs and the result stays 0. With no file name,
-        ' 0 is returned without writing. After a write the result is -1, and SaveCheck depends on
-        ' these values.
+        ' An untitled project is handed to File_SaveAs. With no file name, 0 is returned without
+        ' writing. After a write the result is -1, and when Save As is cancelled or the write
+        ' fails it is 1. SaveCheck depends on these values.
         Dim DataFileName As String
 
         '...履歴....  Ver.1.77.0 2014/07/24 ADD START..............
         If frmMain.Text = My.Application.Info.Title & " Ver." & SystemVer & " - 無題" Then
-            File_SaveAs()
+            If File_SaveAs() Then
+                File_Save = -1
+            Else
+                File_Save = 1
+            End If
             Exit Function
         ElseIf BRINERIA_FILE = "" Then
             File_Save = 0
@@ -160,7 +163,10 @@ Module IO
         Else
             frmMain.GetValue(0)
             DataFileName = BRINERIA_DATA_PATH & BRINERIA_FILE
-            FileWrite_Stream(DataFileName, 0)
+            If FileWrite_Stream(DataFileName, 0) <> 0 Then
+                File_Save = 1
+                Exit Function
+            End If
             File_Save = -1
 
             GetFilePath(DataFileName, BRINERIA_DATA_PATH, BRINERIA_FILE)
@@ -222,7 +228,10 @@ Module IO
         If DataFileName <> "" Then
 
             frmMain.GetValue(0)
-            FileWrite_Stream(DataFileName, 0)
+            If FileWrite_Stream(DataFileName, 0) <> 0 Then
+                File_SaveAs = False
+                Exit Function
+            End If
 
             File_SaveAs = True
 
@@ -600,6 +609,8 @@ Module IO
             End Using
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "保存エラー")
+            Return -1
         End Try
 
         Return 0
@@ -628,6 +639,7 @@ Module IO
 
         FNo = FreeFile()
         FileOpen(FNo, DataFileName, OpenMode.Input)
+        Try
         Input(FNo, VerX)
         ' Older files carry smaller, even negative, version values, and a value above FileVer
         ' means a newer program wrote the file. Each later block below is gated on VerX, so older
@@ -830,6 +842,10 @@ Module IO
         '...<<-------------------------------------------------------------->>...
 
         FileClose(FNo)
+        Catch ex As Exception
+            FileClose(FNo)
+            Throw
+        End Try
         FileRead = 0
 
     End Function
@@ -873,11 +889,12 @@ Module IO
         Hoan = "#0"
 
         Input(FNo, VerX)
-        ' Hoan keeps the first token. "#1" means one extra value comes before the version here,
+        ' Hoan takes the first token only when it is the marker "#1", and otherwise stays "#0".
+        ' "#1" means one extra value comes before the version here,
         ' and one extra value comes before the height block below.
-        Hoan = VerX
 
-        If VerX = "#1" Then
+        If CStr(VerX) = "#1" Then
+            Hoan = VerX
             Input(FNo, VerX)
         End If
 
@@ -1065,16 +1082,19 @@ Module IO
         End If
 
         ' Returns 2 on Cancel, 1 on No, and 0 when nothing changed. On Yes, a File_Save result of
-        ' -1 (written) gives 0, and 0 (untitled and passed to File_SaveAs, or no file name) gives
-        ' 1.
+        ' -1 (written) gives 0, 0 (no file name) gives 1, and 1 (Save As cancelled or the write
+        ' failed) gives 2.
         If DataFlg = 1 Then ' 2016/11/22 ADD
             YesNo = MsgBox("データは更新されています。保存しますか？", vbYesNoCancel + vbExclamation, "保存確認")
             If YesNo = vbYes Then
-                If File_Save() = 0 Then
-                    SaveCheck = 1
-                Else
-                    SaveCheck = 0
-                End If
+                Select Case File_Save()
+                    Case 0
+                        SaveCheck = 1
+                    Case -1
+                        SaveCheck = 0
+                    Case Else
+                        SaveCheck = 2
+                End Select
             ElseIf YesNo = vbNo Then
                 SaveCheck = 1
             Else

@@ -156,7 +156,7 @@ Public Class FileTests
     Public Sub SavedDesignOpensWithTheSameValuesOnEveryPage()
         Dim kfa = Path.Combine(Dir, "設計1.kfa")
         Dim saved, diff As List(Of String), title As String = "", folder As String = "", name As String = ""
-        Dim first As String = "", recent As String = ""
+        Dim first As String = "", recent As String = "", newer = Path.Combine(Dir, "新版.kfa"), afterNewer As String = ""
         Ui.Run(Sub()
                    Dim f = Main()
                    f.MenuItem_New.PerformClick()
@@ -176,6 +176,11 @@ Public Class FileTests
                    ' 上書き保存 of the opened design writes the same file again.
                    File.Delete(kfa)
                    Assert.Equal(-1, IO.File_Save())
+                   ' A file from a newer version is refused, and the open design keeps its file name.
+                   File.WriteAllText(newer, "99" & vbCrLf)
+                   Ui.Answer = Pick(newer)
+                   f.MenuItem_Open.PerformClick()
+                   afterNewer = BRINERIA_FILE
                End Sub)
         Assert.True(saved.Count > 100, saved.Count.ToString())
         Assert.True(diff.Count = 0, String.Join(vbLf, diff))
@@ -183,6 +188,7 @@ Public Class FileTests
         Assert.Equal(Dir & "/|設計1.kfa", folder & "|" & name)
         Assert.Equal(kfa, recent)
         Assert.Equal(first, File.ReadAllText(kfa))
+        Assert.Equal("設計1.kfa", afterNewer)
     End Sub
 
     <Fact>
@@ -201,7 +207,7 @@ Public Class FileTests
                    second = IO.File_Save()
                    asked = Ui.Seen.Count
                End Sub)
-        Assert.Equal(0, first)
+        Assert.Equal(-1, first)
         Assert.EndsWith(" - 新", title)
         Assert.Equal(-1, second)
         Assert.Equal(0, asked)
@@ -244,7 +250,11 @@ Public Class FileTests
                                            "0.8,0.45,0,0.55,0.35", "0,12.5,3.2,0.7,0.25", "1.5,0.6,0.3",
                                            "3,4.1,4.2,4.3", "2,5.1,5.2") & vbCrLf)
         File.WriteAllText(Path.Combine(Dir, "寸法.kfu"), "0,0,0.15,21.5" & vbCrLf)
-        Dim got As Dictionary(Of String, String) = Nothing, flag As Integer, title As String = ""
+        ' A file without the marker starts with the version and has no extra value before the heights.
+        Dim plain = Path.Combine(Dir, "旧寸法.ksn")
+        File.WriteAllText(plain, File.ReadAllText(ksn).Substring(4).Replace("0,12.5,", "12.5,"))
+        File.Copy(Path.Combine(Dir, "寸法.kfu"), Path.Combine(Dir, "旧寸法.kfu"))
+        Dim got As Dictionary(Of String, String) = Nothing, gotPlain As Dictionary(Of String, String) = Nothing, flag As Integer, title As String = ""
         Ui.Run(Sub()
                    Dim f = Main()
                    f.MenuItem_New.PerformClick()
@@ -253,6 +263,10 @@ Public Class FileTests
                    got = Snap(f)
                    flag = DataFlg
                    title = f.Text
+                   f.MenuItem_New.PerformClick()
+                   Ui.Answer = Pick(plain)
+                   f.MenuItem_Import.PerformClick()
+                   gotPlain = Snap(f)
                End Sub)
         Dim want As New Dictionary(Of String, String) From {
             {"TxtMae", "0.800"}, {"TxtKou", "0.800"}, {"TxtKakuHei", "0.450"}, {"TxtSokuHyou", "0.550"},
@@ -263,6 +277,7 @@ Public Class FileTests
             {"ComboRN1", "2"}, {"TxtRSz11", "5.100"}, {"TxtRSz12", "5.200"},
             {"TxtMat", "0.150"}, {"TxtTanMat", "21.50"}, {"OptKtype1", "True"}}
         Assert.Empty(Differences(want, got))
+        Assert.Empty(Differences(want, gotPlain))
         Assert.Equal(1, flag)
         Assert.EndsWith(" - 無題", title)
     End Sub
@@ -284,7 +299,7 @@ Public Class FileTests
 
     <Fact>
     Public Sub ClosingWithChangedDataAsksToSaveAndCancelKeepsTheWindow()
-        Dim unchanged, changed As Integer, asked As New List(Of String)
+        Dim unchanged, changed, yesThenCancel As Integer, asked As New List(Of String)
         Ui.Run(Sub()
                    Dim f = Main()
                    f.MenuItem_New.PerformClick()
@@ -296,9 +311,16 @@ Public Class FileTests
                    Ui.Answer = Pick("", DialogResult.Cancel)
                    changed = IO.SaveCheck()
                    asked.AddRange(Ui.Seen)
+                   ' Yes, then Cancel in the Save As dialog of the untitled design.
+                   Ui.Answer = Function(d)
+                                   d.DialogResult = If(d.Controls.OfType(Of ListView)().Any(), DialogResult.Cancel, DialogResult.Yes)
+                                   Return True
+                               End Function
+                   yesThenCancel = IO.SaveCheck()
                End Sub)
         Assert.Equal(0, unchanged)
         Assert.Equal(vbCancel, changed)
         Assert.Equal({"保存確認:Yes No Cancel"}, asked)
+        Assert.Equal(vbCancel, yesThenCancel)
     End Sub
 End Class
