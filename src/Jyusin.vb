@@ -567,7 +567,7 @@ Module Jyusin
 
         Dim a3 As Double              ' フレームの最終面積                                               [面]
         a3 = a1 - a2                                   '台形の面積
-        Marume.funMarume(a3, 0.001, 0)
+        a3 = Marume.funMarume(a3, 0.001, 0)
 
         Dim gx As Double              ' フレームのX座標の重心                                            [長]
         Dim gy As Double              ' フレームのY座標の重心                                            [長]
@@ -745,7 +745,7 @@ Module Jyusin
 
         Dim a3 As Double              ' 台形の面積                                                       [面]
         a3 = a1 - a2                                   '台形の面積
-        Marume.funMarume(a3, 0.001, 0)
+        a3 = Marume.funMarume(a3, 0.001, 0)
 
         Dim gx As Double              ' 台形のX座標の重心                                                [長]
         Dim gy As Double              ' 台形のY座標の重心                                                [長]
