@@ -105,7 +105,7 @@ Module Marume
     End Function
     Public Function funFmod(ByVal X As Double, ByVal y As Double) As Double
         Dim Ans As Double
-        Dim I As Integer
+        Dim I As Double
 
         ' Floored division, so the result takes the sign of y: funFmod(-7, 3) is 2.
         I = Int(X / y)
