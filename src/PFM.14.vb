@@ -145,8 +145,7 @@ Partial Module PFM
         ΔCGx = C_.X - G_.X
         ΔCGy = C_.Y - G_.Y
         ' Negative X is left and negative Y is front. A zero ΔCGx or ΔCGy matches no branch, and
-        ' neither does ChkAAD() <> 0 in the last branch. In those cases iA_ and iB_ keep their
-        ' incoming values.
+        ' then iA_ and iB_ keep their incoming values.
         If ΔCGx < 0# And ΔCGy < 0# Then
             If ChkAAD() = 0 Then
                 iA_ = SearchMenNfromJI(0, 0, 0, 0)
@@ -213,9 +212,23 @@ Partial Module PFM
                 If i >= 1 Then
                     iB_ = SearchMenNfromJI(RNumA - 1, i - 1, 0, 0)
                 End If
+            Else
+                For i = 0 To MenN - 1
+                    If Men(i).Type = 4 AndAlso Men(i).ZoAA <> 1 Then
+                        If Men(i).HNo = RNum1 - 1 Then
+                            iA_ = i
+                        ElseIf Men(i).HNo = RNum1 - 2 Then
+                            iB_ = i
+                        End If
+                    End If
+                Next
             End If
         End If
-        ' iA_ and iB_ must index Men here, since nothing above confirms a find.
+        ' A compartment that was not found leaves -1, and then -1 comes back.
+        If iA_ < 0 Or iB_ < 0 Then
+            ItiBallast2 = -1
+            Exit Function
+        End If
         GA = Men(iA_).GA
         GB = Men(iB_).GA
         ΔCAx = C_.X - GA.X
@@ -445,9 +458,13 @@ Partial Module PFM
         ' (-1,-1), ΣW 100, ΔCA (2,1) and ΔCB (1,2) give m 2, s 3, t -100, and WBa = WBb = 33.333.
         a = -t / s
         WBb = funMarume(a, 0.001, 0)
-        ' WBa comes back from the x equation, so ΔCA.X must be nonzero here, and s must be nonzero
-        ' above.
-        WBa = funMarume((-ΔM_x - ΔCB.X * WBb) / ΔCA.X, 0.001, 0)
+        ' WBa comes back from the x equation, or from the y equation when ΔCA.X is near zero, and
+        ' s must be nonzero above.
+        If Math.Abs(ΔCA.X + p) < 0.001 Then
+            WBa = funMarume((-ΔM_y - ΔCB.Y * WBb) / ΔCA.Y, 0.001, 0)
+        Else
+            WBa = funMarume((-ΔM_x - ΔCB.X * WBb) / ΔCA.X, 0.001, 0)
+        End If
         tanz = SB.BalTan
         ' Volumes are the rounded weights divided by SB.BalTan, which must be nonzero.
         VBa = funMarume(WBa / tanz, 0.001, 0)
