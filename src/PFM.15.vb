@@ -152,9 +152,9 @@ Partial Module PFM
                 Men(I).VGSH_B(k, BalSetNo) = WrkVG
 
                 NowHantiH = Math.Abs(Men(I).VA_B(k, BalSetNo)) - Math.Abs(Men(I).VVH_B(k, BalSetNo)) - Math.Abs(Men(I).VHH_B(k, BalSetNo)) - Math.Abs(Men(I).VSH_B(k, BalSetNo))
-                ' Only the hold-down layer's volume is kept, measured from WOBMin up to BH + B_HB
+                ' Only the hold-down layer's volume is kept, measured from BH + B_HB up to BH + B_HB
                 ' + OsaAtu.
-                NowHantiH = funMarume(NowHantiH - WOBMin, 0.001, 0)
+                NowHantiH = funMarume(NowHantiH - WOBMin - T_HB, 0.001, 0)
                 '--------------------------------------------------------------
             End If
 
@@ -214,7 +214,7 @@ B_HB_Haba_Atumi_Aru:
                 If WBAll >= TkanHse + TB + KanBal + OsaH Then
                     TB_ = (WBAll - TkanHse - TB - KanBal - OsaH + OsaBh2) / SB.BalTan
                     AddH = funMarume(TB_ / VatuBal, 0.001, 0)
-                    BH_ = funMarume(Atu.Hanti + AddH + B_HB, 0.001, 0)
+                    BH_ = funMarume(Atu.Hanti + AddH - BH, 0.001, 0)
                     GetBallastH = 0
                 Else
                     WrkTB = Atu.Hanti
@@ -323,8 +323,7 @@ B_HB_Haba_Atumi_Aru:
                                            MsgBoxStyle.OkOnly, "メッセージ")
                         GetBallastH = -1
                     Else
-                        ' Unlike the other branches, this thickness is measured from BH and does
-                        ' not add B_HB.
+                        ' As in the other branches, this thickness is measured from BH.
                         BH_ = WrkTB - BH
                         BH_ = funMarume(BH_, 0.001, 0)
                         GetBallastH = 0
