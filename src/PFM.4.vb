@@ -214,6 +214,7 @@ Partial Module PFM
         VGJoGo.Z = funMarume(Keimi * VGGo.Z, 0.001, 0)
 
         If (FNumPdt > 0) Then
+            PrintLine(FNumPdt, "$R  3")
             PrintLine(FNumPdt, "$0  G表Body2.pfm")
             PrintLine(FNumPdt, "00  前壁")
             PrintLine(FNumPdt, "02  " & Format_DP(6, 3, VGGo.X))
