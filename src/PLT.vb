@@ -660,6 +660,7 @@ Partial Module PLT
 
             For i = 0 To SlitPar_K.N - 1
                 iLK3 = SlitPar_K.B(i)
+                iFLK3 = SlitCom_K.C
                 ' Blocks with zero height or zero width are skipped.
                 If iLK3 > 0.0001 And iFHK3 > 0.0001 Then
 
