@@ -16,6 +16,8 @@ Partial Module PZK
         FNum1 = FreeFile()
         ' OpenMode.Output creates the file or empties an existing one.
         FileOpen(FNum1, BRINERIA_PATH & "\10平面図Slit.pdt", OpenMode.Output)
+        Dim FNum2 As Integer
+        Try
         PrintLine(FNum1, "平面図Slit")
         ' The second header line is built from the job file name without folder and extension.
         PrintLine(FNum1, CalTool.DateTimeforPrn2(Path.GetFileNameWithoutExtension(BRINERIA_FILE)))
@@ -24,7 +26,6 @@ Partial Module PZK
         PrintLine(FNum1, "00  平面図(スリット)")
 
         '平面図SMファイルをオープンする
-        Dim FNum2 As Integer
         FNum2 = FreeFile()
         FileOpen(FNum2, BRINERIA_PATH & "\平面図Slit.pzk", OpenMode.Output)
         PrintLine(FNum2, "平面図Slit")
@@ -2274,8 +2275,10 @@ Partial Module PZK
               0, x1, FNum2, frmMain.GetIkeihoukou(), PenC2, k2, 2, 0, 0, 0, 0, 0)
 
         ' FileClose flushes buffered output. Both files must be closed before anything reads them.
-        FileClose(FNum2)
+        Finally
+        If FNum2 <> 0 Then FileClose(FNum2)
         FileClose(FNum1)
+        End Try
         ' The function returns 0 whenever it reaches this point; an exception from file I/O goes
         ' to the caller instead.
         Return 0
