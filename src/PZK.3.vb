@@ -75,9 +75,9 @@ Partial Module PZK
         Dim DrwWidth As Integer = WidthV       '描画幅（図形の大きさ）
         Dim DrwHeight As Integer = HeightV     '描画高さ（図形の大きさ）
 
-        ' The figure extent gets 10% padding from padSize. The fit uses Stn, which is KTakasa
-        ' here even when YTakasa is larger, while MoveX centres on the larger of the two.
-        Dim ZukeiX As Double = Stn * (1 + padSize)          '図形の大きさＷ
+        ' The figure extent gets 10% padding from padSize. The fit uses StnMax, the larger of
+        ' the two heights, the same value that MoveX centres on.
+        Dim ZukeiX As Double = StnMax * (1 + padSize)          '図形の大きさＷ
         Dim ZukeiY As Double = KihonPF3.Y * (1 + padSize)   '図形の大きさＨ
 
         '拡大率の計算
@@ -805,6 +805,7 @@ Partial Module PZK
                     ' Corners are cut by ck only if the slit is at least 2 * ck in both
                     ' directions; otherwise ck becomes 0 and a plain rectangle is drawn.
                     ' Example: ck 0.05 with B 0.08, which is less than 0.10, gives no chamfer.
+                    ck = SlitCom_K.C
                     If Slitw < ck * 2 Then ck = 0
                     If Slith_K < ck * 2 Then ck = 0
 
