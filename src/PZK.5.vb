@@ -372,7 +372,7 @@ Partial Module PZK
                         Else
                             buf = "L " & VB.Format(henP1.X, "0") & Alignment & VB.Format(henP1.Y, "0") & Alignment & VB.Format(henP2.X, "0") & Alignment & VB.Format(henP2.Y, "0") & Alignment & VB.Format(xPMType, "0") & Alignment & "1" : PrintLine(filenum2, buf)
                         End If
-                        xPMType = 0
+                        If Hensu.Men(index).Type <> 4 Then xPMType = 0
                         '中破線対応
                         If Hensu.Men(index).Type = 1 And (Hensu.KihonP3.Y - Hensu.Keisya.HMae - Hensu.Keisya.HAtu) < Hensu.Men(index).P(2).Y Then
                             ' The left side is tested against KihonP3.Y and P(2).Y, not KihonP4
@@ -506,6 +506,7 @@ Partial Module PZK
 
         '----- 下端2本目持出線対応
         If Hensu.KType = 2 Then
+            xPMType = 0
             '1本目
             ansP1.X = Hensu.KihonP2.X
             ' Two full-width lines run from KihonP2.X to KihonP1.X. With KihonP4.Y = 5000, HMae =
