@@ -44,7 +44,7 @@ Partial Module PZK
 		MamaSw = 1
 		Dim Base_PZK As Double = 11
 		
-		If Value > -9999999 And Value < -9999999 Then
+		If Value < -9999998.9999 Then
 			FigureMoji = Moji
 		Else
 			FigureMoji = Moji & BRINERIACal.FormatFY(Value, 0, 0, 0, 0, 0, 0, MamaSw, KeisyuName)
@@ -108,7 +108,6 @@ Partial Module PZK
 			CalTool.funCal_vrt(CP9.X, CP9.Y, CP10.X, CP10.Y, BSw * -YP2, CP14.X, CP14.Y)
 		End If
 		
-		CalTool.funCal_hrz(AX, AY, BX, BY, XP, CP17.X, CP17.Y)
 		' DSw 1 or 3 starts the B-side extension line at CP7, and DSw 2 or 3 starts the A-side one
 		' at CP8; any other DSw uses CP1 and CP4.
 		If DSw > 0 Then
@@ -128,7 +127,8 @@ Partial Module PZK
 			CalTool.funCal_vrt(CP11.X, CP11.Y, CP12.X, CP12.Y, BSw * YP2, CP16.X, CP16.Y)
 		End If
 		
-		CalTool.funCal_hrz(BX, BY, AX, AY, XP, CP18.X, CP18.Y)
+		CalTool.funCal_hrz(CP3.X, CP3.Y, CP6.X, CP6.Y, XP, CP17.X, CP17.Y)
+		CalTool.funCal_hrz(CP6.X, CP6.Y, CP3.X, CP3.Y, XP, CP18.X, CP18.Y)
 		If DSw > 0 Then
 			CalTool.funCal_vrt(AXD, AYD, BXD, BYD, BSw * -KasenPitch, CP8.X, CP8.Y)
 		End If
