@@ -1736,10 +1736,10 @@ Partial Module PZK
             End If
 
             'arrow symbol
+            If i <= MenN - 1 AndAlso Men(i).Zo >= 1 AndAlso Men(i).Zo <= 7 Then
             If frmMain.GetIkeihoukou = 0 Then
-                ' This label block runs even when no panel matched or Zo was outside 1 to 7. In
-                ' that case cs and the label position come from whatever values v4X and v4Y last
-                ' held.
+                ' This label block runs only when a panel matched and its Zo is 1 to 7, so cs and
+                ' the label position come from the arrow just drawn.
                 cs = Getθ(v4X.Y, v4X.X, v4Y.Y, v4Y.X)
             Else
                 cs = Getθ(v4X.X, v4X.Y, v4Y.X, v4Y.Y)
@@ -1769,6 +1769,7 @@ Partial Module PZK
                 PrintLine(a, "K " + Format(pt_v4.X, "0") + defNameG + Format(pt_v4.Y, "0") + t1)
             End If
             PrintLine(a, UList)
+            End If
         End If
 
         ' Both files are closed here; the job list, opened first, is closed last.
