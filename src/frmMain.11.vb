@@ -828,6 +828,7 @@ Partial Public Class frmMain
                 FGPen.Dispose()
                 f.Dispose()
                 FGBrush2.Dispose()
+                fmt2.Dispose()
 
 
                 '<<本体寸法>>
