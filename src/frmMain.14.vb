@@ -124,9 +124,9 @@ Partial Public Class frmMain
         Dim x As Integer
 
         x = 1
-        ' TabControl1 needs at least two pages. While page 1 is disabled, the selection change is
+        ' TabControl1 needs at least two pages. Selecting page 1 while it is disabled is
         ' cancelled and that page's text turns red.
-        If TabControl1.TabPages(x).Enabled = False Then
+        If e.TabPageIndex = x AndAlso TabControl1.TabPages(x).Enabled = False Then
             TabControl1.TabPages(x).ForeColor = Color.Red
             e.Cancel = True
         End If
