@@ -71,6 +71,7 @@ Partial Public Class frmMain
             mr = 1
 
             kk = FreeFile()
+            PrnNo = kk
 
             ' Output mode recreates the file on each run, so the report always reflects only this
             ' calculation.
@@ -558,6 +559,7 @@ Partial Public Class frmMain
                                 ' displaces, taken from a lower stage.
                                 If BalRet <= 3 Then
                                     '   押えバラストと調整バラスト（除外される）
+                                    x1 = 1
                                     BalNo = 1
                                     '- 20120419
 
