@@ -176,6 +176,8 @@ Partial Public Class frmMain
                 ' With both alignments centred, the point given is the centre of the text, here
                 ' the centre of the cell.
                 e.Graphics.DrawString(strBack, fnt, Brushes.Magenta, x + 0.5 * g, y + 0.5 * g, sf)
+                sf.Dispose()
+                fnt.Dispose()
             Next
         Next
 
