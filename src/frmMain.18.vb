@@ -92,6 +92,7 @@ Partial Public Class frmMain
                 If BRINERIACal.ChkAAD() = 1 And Men(p1).Type = 1 Then   '下がり天井選択時
                     Continue For
                 End If
+                If Path_SB(WK_m).Area IsNot Nothing Then Path_SB(WK_m).Area.Dispose()
                 Path_SB(WK_m).Area = New GraphicsPath
                 ReDim WK_Pa(3)
                 ' The point array has exactly N entries, one per corner of this panel.
@@ -311,6 +312,9 @@ Partial Public Class frmMain
                 If WK_TextData = "0.000" Then WK_TextData = ""
                 e.Graphics.DrawString(WK_TextData, myFont, mySolidBrush, CInt(WK_P1_L_W.X), CInt(WK_P1_L_W.Y + WK_W), myFormat)
             End If
+            myFormat.Dispose()
+            myFont.Dispose()
+            mySolidBrush.Dispose()
         Next
 
         'バー図用のGcとGc'を表示
@@ -362,6 +366,7 @@ Partial Public Class frmMain
         objPen2 = New Pen(WK_Color)
 
         If Result(3).GCFlg = 1 Then
+            objPen2.Dispose()
             objPen2 = New Pen(WK_Color)
             If GetIkeihoukou() = 0 Then
                 e.Graphics.DrawLine(objPen2, WK_P1_L_W.Y, WK_P1_L_W.X, WK_P1_L_H.Y, WK_P1_L_H.X)
@@ -392,6 +397,7 @@ Partial Public Class frmMain
 
         ' Joint lines are drawn in white for every panel except beams and decks. They come after
         ' the fills so they stay visible.
+        objPen2.Dispose()
         objPen2 = New Pen(Color.White)
         For p1 = 0 To MenN - 1
             If Men(p1).Type = 1 Or Men(p1).Type = 4 Then    '1:梁(吊ボルト) 4:デッキ(山)
@@ -661,6 +667,8 @@ Partial Public Class frmMain
         End If
 
         ' This runs on every repaint of the box, not only when the data changes.
+        objPen2.Dispose()
+
         Call frmMainResultDisp()
     End Sub
 
