@@ -379,6 +379,7 @@ Partial Public Class frmMain
             Else
                 FB.UmeFlg(Men(MenNo).VNo, Men(MenNo).HNo) = 0
             End If
+            DataFlg = 1
 
         Next
         CalAntei(-1)

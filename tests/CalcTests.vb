@@ -103,7 +103,7 @@ Public Class CalcTests
     ''' </summary>
     <Fact>
     Public Sub BallastMovesTheResults()
-        Dim r0, r2a, r2b, r3 As Hensu.ResultPara, dflg As Integer, filled As Integer, rFill As Hensu.ResultPara, rNoFill As Hensu.ResultPara
+        Dim r0, r2a, r2b, r3 As Hensu.ResultPara, dflg As Integer, filled, fillFlag As Integer, rFill As Hensu.ResultPara, rNoFill As Hensu.ResultPara
         Ui.Started(Sub(f)
                     TypePlainBox(f)
                     f.ToolStripButton12.PerformClick()
@@ -133,7 +133,9 @@ Public Class CalcTests
                     f.PictureBox初期バラスト.Refresh()
                     rNoFill = Hensu.Result(0)
                     f.Button43.PerformClick()
+                    DataFlg = 0
                     Handler(f, "BtnFill_Click")
+                    fillFlag = DataFlg
                     filled = Hensu.FB.UmeFlg(0, 0)
                     rFill = Hensu.Result(0)
                     Handler(f, "BtnFill_Click")
@@ -145,6 +147,7 @@ Public Class CalcTests
         Assert.True(r3.W > r2a.W + 18 * 160, "調整バラスト 1 m: " & r3.W)
         Assert.True(r3.G.Z < r2a.G.Z)
         Assert.Equal(1, filled)
+        Assert.Equal(1, fillFlag)
         Assert.True(rFill.W > rNoFill.W + 1000, "充填: " & rFill.W & " / " & rNoFill.W)
     End Sub
 
