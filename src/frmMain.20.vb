@@ -79,6 +79,7 @@ Partial Public Class frmMain
         ' Men(k); MenNo maps back.
         For i = 0 To MenN - 1
             If Men(i).Type = 1 Then
+                If Path_FB(kk).Area IsNot Nothing Then Path_FB(kk).Area.Dispose()
                 Path_FB(kk).Area = New GraphicsPath
                 ' The ReDim sizes myPoint to the face's vertex count. The final branch fills
                 ' indexes 0..4, so it expects N = 5.
@@ -285,6 +286,9 @@ Partial Public Class frmMain
 
             End If
 
+            sf.Dispose()
+            font2.Dispose()
+            mybrush.Dispose()
         Next i
 
 
@@ -378,6 +382,7 @@ Partial Public Class frmMain
 
         ' All beam outlines from here on use this white pen. Any code that sets DashStyle to Dot
         ' must reset it to Solid, or every later segment comes out dotted.
+        Fpen.Dispose()
         Fpen = New Pen(Color.White)
 
 
@@ -654,6 +659,8 @@ Partial Public Class frmMain
                 e.Graphics.DrawLine(Fpen, KK2.X, KK2.Y, Pstr.X, Pstr.Y)
             End If
         End If
+
+        Fpen.Dispose()
 
         ' This runs at the end of every paint that gets past the early exits, after all drawing is
         ' done.
