@@ -1886,6 +1886,9 @@ Partial Public Class frmMain
                 e.Graphics.TranslateTransform(-xp1.X, -xp1.Y)
             End If
 
+            brush.Dispose()
+            fnt.Dispose()
+            format.Dispose()
         End If
 
         '束,入母屋の場合傾斜ありでも束心を標準とする
@@ -2021,6 +2024,7 @@ Partial Public Class frmMain
             End If
 
             ' xTheta comes from the pt1 and pt2 last written in the Zo branches.
+            If ii <= MenN - 1 AndAlso Men(ii).Zo >= 1 AndAlso Men(ii).Zo <= 7 Then
             If GetIkeihoukou() = 0 Then
                 xTheta = BRINERIACal.Getθ(pt1.Y, pt1.X, pt2.Y, pt2.X)
             Else
@@ -2086,9 +2090,14 @@ Partial Public Class frmMain
                 e.Graphics.RotateTransform(-xTheta)
                 e.Graphics.TranslateTransform(-xp1.X, -xp1.Y)
             End If
+            brush.Dispose()
+            fnt.Dispose()
+            format.Dispose()
+            End If
 
         End If
 
+        pen.Dispose()
     End Sub
 
 End Class
