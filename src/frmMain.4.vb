@@ -437,11 +437,10 @@ Partial Public Class frmMain
         End If
 
         '個数はデフォルトで1個
-        If Hensu.SlitCom.N = CInt(TxtSlitN.Text) Or CKSw = 0 Then
-            ' CInt, here and in the condition above, throws on empty or non-numeric text, unlike
-            ' Val, and rounds a decimal count. A blank slit count therefore ends the read here,
-            ' and the later values are left unread.
-            Hensu.SlitCom.N = CInt(TxtSlitN.Text)
+        If Hensu.SlitCom.N = CInt(Val(TxtSlitN.Text)) Or CKSw = 0 Then
+            ' The text goes through Val, here and in the condition above, so empty or non-numeric
+            ' text gives 0, and CInt rounds a decimal count.
+            Hensu.SlitCom.N = CInt(Val(TxtSlitN.Text))
         Else
             CKErrSw = 1
         End If

@@ -131,6 +131,12 @@ Public Class GridTests
                    TypeIn(f.AeC_GRIDスリット部, 0, 0, "2")
                    Assert.Equal(2, SlitPar(0).N)
                    Assert.Equal({0.3, 0.0}, SlitPar(0).B.Take(2))
+                   ' A blank count box reads as 0, and the values after it are still read.
+                   f.TxtSlitN.Text = ""
+                   f.TxtSlitB.Text = "0.25"
+                   f.GetValue(0)
+                   Assert.Equal(0, SlitCom.N)
+                   Assert.Equal(0.25, SlitCom.B(0))
                End Sub)
     End Sub
 
