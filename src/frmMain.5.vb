@@ -447,6 +447,9 @@ Partial Public Class frmMain
                                     PictureBox1, GetIkeihoukou())
                         PictureBox1.Invalidate()
                     End If
+                 Else
+                    Raver_DispSW = False
+                    PictureBox1.Invalidate()
                 End If
 
             ElseIf e.Button = MouseButtons.Right Then
