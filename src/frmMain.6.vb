@@ -251,7 +251,9 @@ Partial Public Class frmMain
                     Else
                         e.Graphics.DrawLine(px, CInt(p1.X), CInt(p1.Y), CInt(p2.X), CInt(p2.Y))
                     End If
-                    px.DashStyle = DashStyle.Solid
+                    If Hensu.Men(i).Type = 1 And (Hensu.KihonP4.Y - Hensu.Keisya.HMae - Hensu.Keisya.HAtu) < Hensu.Men(i).P(3).Y Then
+                        px.DashStyle = DashStyle.Solid
+                    End If
 
                     ' The P0-P2 side repeats the split, but its limit comes from KihonP3.Y and is
                     ' compared with P2.Y. The two sides of one panel can therefore split at
@@ -351,6 +353,7 @@ NextLoop_Men:
         ' For Ktype 2, two lines from KihonP2.X to KihonP1.X mark Y = KihonP4.Y - HMae and the
         ' same value minus HAtu. The second is the limit used for the edge splits above.
         If GetKtype() = 2 Then
+            px.DashStyle = DashStyle.Solid
             Men_P1.X = Hensu.KihonP2.X
             Men_P1.Y = Hensu.KihonP4.Y - Hensu.Keisya.HMae
             Men_P2.X = Hensu.KihonP1.X
@@ -420,6 +423,8 @@ NextLoop_Men:
                 End If
 
                 myBrush.Dispose()
+                f.Dispose()
+                sf.Dispose()
             End If
 NextLoop_Men2:
         Next i
@@ -910,6 +915,8 @@ NextLoop_Men2:
             End If
             px.Dispose()
             myBrush.Dispose()
+            f.Dispose()
+            sf.Dispose()
         Next i
 
     End Sub
