@@ -641,6 +641,7 @@ Partial Public Class frmMain
             H1 = SlitCom_K.H
             For i = 0 To SlitPar_K.N - 1
                 B1 = SlitPar_K.B(i)
+                C1 = SlitCom_K.C
                 ' A slit with zero width or height is skipped entirely.
                 If B1 > 0.0001 And H1 > 0.0001 Then
                     ' The chamfer is dropped when cuts at both ends would overlap, that is, when
@@ -1589,6 +1590,8 @@ Partial Public Class frmMain
         DrawYa(Q1.Y, Q1.X, Q2.Y, Q2.X, "", -9999999.0#, 0, MojiColor, e, TanukiCount, 0, 2)
 
         T1 = FormatFY(Atu.Tei * 1000.0#, 0, 0, 0, 0, 0, 0, unitK, taniK)
+        sizeDrawString = e.Graphics.MeasureString(T1, MojiFont)
+        Lth = sizeDrawString.Width
         Theta = Getθ(Q1.Y, Q1.X, Q2.Y, Q2.X)
         If Theta < 1.0# Then
         ElseIf Theta > 89.0# And Theta < 91 Then
@@ -1659,8 +1662,10 @@ Partial Public Class frmMain
             End If
 
             T1 = FormatFY(Keisya.Atu * 1000.0#, 0, 0, 0, 0, 0, 0, unitK, taniK)
+            DanK2.Dispose()
             DanK2 = New System.Drawing.SolidBrush(System.Drawing.Color.Aqua)
             LenB(T1)
+            MojiFont.Dispose()
             MojiFont = New System.Drawing.Font("ＭＳ ゴシック", MojiSize_)
             '文字列描画に必要なサイズを調べる
             sizeDrawString = e.Graphics.MeasureString(T1, MojiFont)
@@ -1801,5 +1806,8 @@ Partial Public Class frmMain
         ' The pen is created on every paint and released here. The early return happens before the
         ' pen exists.
         Pens.Dispose()
+        DanK2.Dispose()
+        MojiFont.Dispose()
+        sF6.Dispose()
     End Sub
 End Class
