@@ -890,9 +890,8 @@ Module IO
 
         Input(FNo, VerX)
         ' Hoan takes the first token only when it is the marker "#1", and otherwise stays "#0".
-        ' "#1" means one extra value comes before the version here,
-        ' and one extra value comes before the height block below.
-
+        ' "#1" means one extra value comes before the version here, and one extra value comes
+        ' before the height block below.
         If CStr(VerX) = "#1" Then
             Hoan = VerX
             Input(FNo, VerX)
